@@ -1,0 +1,51 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStripMain As MenuStrip
+    Friend WithEvents 終了XToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 設定SToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ブラウザ操作OToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ヘルプHToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents WebView2Main As Microsoft.Web.WebView2.WinForms.WebView2
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents RadioButtonAlertOff As RadioButton
+    Friend WithEvents RadioButtonAlertOn As RadioButton
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents RadioButtonSpecialStation25 As RadioButton
+    Friend WithEvents RadioButtonNew25 As RadioButton
+    Friend WithEvents OnlineManualMToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents このソフトウェアについてAToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents RichTextBoxAlertList As RichTextBox
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents DataGridViewSetAlertList As DataGridView
+    Friend WithEvents ButtonAllDelete As Button
+    Friend WithEvents ButtonDelete As Button
+    Friend WithEvents ButtonEdit As Button
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents ButtonSet As Button
+    Friend WithEvents TimerTaskSpot As Timer
+    Friend WithEvents TimerSerchAlert As Timer
+    Friend WithEvents TimerSetAlertList As Timer
+    Friend WithEvents TextBoxCallsignTo As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ComboBoxMode As ComboBox
+    Friend WithEvents TextBoxCallsignFrom As TextBox
+    Friend WithEvents TextBoxComment As TextBox
+    Friend WithEvents TextBoxQthName As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents NotifyIconAlert As NotifyIcon
+    Friend WithEvents ButtonDeleteAlertHitList As Button
+    Friend WithEvents TimerHitAlertListBlink As Timer
+    Friend WithEvents DataGridViewImageColumn1 As DataGridViewImageColumn
+    Friend WithEvents TimerCheckAlermSound As Timer
+    Friend WithEvents TimerDoneAlert As Timer
+    Friend WithEvents TimerAlertAlermSound As Timer
+    Friend WithEvents TimerCloseHitIcon As Timer
+    Friend WithEvents ButtonAlertListAllUnselect As Button
+End Class
