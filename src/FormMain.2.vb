@@ -184,8 +184,8 @@ Partial Public Class FormMain
             '読めない文字を"?"に置き換えるShift_JISのエンコーディングを作成
             Dim de As Text.DecoderReplacementFallback =
               New Text.DecoderReplacementFallback("?")
-            Dim ie As Text.Encoding = Text.Encoding.GetEncoding(
-              "shift_jis", Text.EncoderFallback.ReplacementFallback,
+            Dim ie As Text.Encoding = System.Text.Encoding.GetEncoding(
+              "shift_jis", System.Text.EncoderFallback.ReplacementFallback,
               CType(de, System.Text.DecoderFallback))
 
             'VisualBasic.FileIOの名前空間にある

@@ -7,6 +7,9 @@ Imports Microsoft.Web.WebView2.Core
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
+    'LINE NotifyのアドレスはApp.configのLineNotifyUrl、既定は実サービス
+    Private Shared ReadOnly LINE_NOTIFY_URL As String = If(System.Configuration.ConfigurationManager.AppSettings("LineNotifyUrl"), "https://notify-api.line.me/api/notify")
+
     Private Sub LineNotify(message As String)
         ' The token is read from the settings dialog at send time, so edits there take effect
         ' without a restart.
@@ -16,7 +19,7 @@ Partial Public Class FormMain
         Dim lineNotify As Object = CreateObject("MSXML2.XMLHTTP")
         ' False makes the request synchronous. The UI thread waits until the server answers or the
         ' request fails.
-        lineNotify.Open("POST", "https://notify-api.line.me/api/notify", False)
+        lineNotify.Open("POST", LINE_NOTIFY_URL, False)
         lineNotify.setRequestHeader("Authorization", "Bearer " & token)
         lineNotify.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
         lineNotify.Send("message=" & message)

@@ -4,15 +4,9 @@ Imports System.Text
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
-    'サウンド再生 muilti2
-    <DllImport("winmm.dll", EntryPoint:="mciSendString", CharSet:=CharSet.Auto)>
-    Private Shared Function mciSendString(command As String, buffer As StringBuilder, bufferSize As Integer, hwndCallback As IntPtr) As Integer
-    End Function
-
     'アラートリストのアラート時レコードのアクティブ時間調整
     '---サウンドアラート
     '----------------------ブラウザ
-    Public Const ONLINE_MANUAL_URL As String = "http://www.app-vendor.example/application/windows/win_orgsoft/manual/alt_for_jc/2000/alt_for_jc.html"
     '---定数
 
     '設定済みアラートリストの編集用

@@ -15,18 +15,30 @@ Partial Public Class FormMain
 
         Dim no As Boolean
         ' NewSpot is captured before ReadSpots runs.
-        no = NewSpot
+        no = blStartWebMessageReceived
 
         If Not ReadSpots(erreur, Now) Then
         Else
             If no = True Then
-                Me.BeginInvoke(Sub() TextBoxRXFreq_TextChanged(Nothing, Nothing))
-                Call ShowNewSpot()
+                Call SearchAlertSel()
             End If
         End If
 
         STaskRunning = False
 
     End Sub
+
+    ''' <summary>
+    ''' TaskSpot2の読込が終わっていれば読込を止めて次の巡回(TimerSetAlertList)を始め、Trueを返す。
+    ''' 読込中はFalseを返す。
+    ''' </summary>
+    Private Function ReadSpots(ByRef erreur As String, dtRead As Date) As Boolean
+        If blStartWebMessageReceived = False Then Return False
+        blStartWebMessageReceived = False
+        TimerTaskSpot2.Enabled = False
+        TimerTaskSpot.Enabled = False
+        TimerSetAlertList.Enabled = True
+        Return True
+    End Function
 
 End Class

@@ -92,12 +92,12 @@ Partial Public Class FormMain
     'アラート設定関連ファイル保存場所
     Public Const StrSaveAlertListPath As String = "\alert.ini"
 
-    'J-CLUSTER URL定数定義
-    Private Const JCLUSTER_DASHBOARD_URL_TOP As String = "https://qrv.jp/"
-    Private Const JCLUSTER_DASHBOARD_URL_NEW25 As String = "https://qrv.jp/request.aspx?parm=latest25"
-    Private Const JCLUSTER_DASHBOARD_URL_SS25 As String = "https://qrv.jp/request.aspx?parm=latest500"
-    Private Const JCLUSTER_SPOT_SUBMIT As String = "https://qrv.jp/submit"
-    Private Const JCLUSTER_SPOT_DELETE As String = "https://qrv.jp/delete"
+    'J-CLUSTER URL定義(サイトのアドレスはApp.configのJClusterUrl、既定は実サイト)
+    Private Shared ReadOnly JCLUSTER_DASHBOARD_URL_TOP As String = If(System.Configuration.ConfigurationManager.AppSettings("JClusterUrl"), "https://qrv.jp/")
+    Private Shared ReadOnly JCLUSTER_DASHBOARD_URL_NEW25 As String = JCLUSTER_DASHBOARD_URL_TOP & "request.aspx?parm=latest25"
+    Private Shared ReadOnly JCLUSTER_DASHBOARD_URL_SS25 As String = JCLUSTER_DASHBOARD_URL_TOP & "request.aspx?parm=latest500"
+    Private Shared ReadOnly JCLUSTER_SPOT_SUBMIT As String = JCLUSTER_DASHBOARD_URL_TOP & "submit"
+    Private Shared ReadOnly JCLUSTER_SPOT_DELETE As String = JCLUSTER_DASHBOARD_URL_TOP & "delete"
 
     'JCLUSTER Alert常時検索タイトル
     Private Const ALERT_FOR_JCLUSTER_TITLE As String = "☆Hit! Alert for J-Cluster☆彡"
