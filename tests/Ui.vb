@@ -57,8 +57,9 @@ Friend Module Ui
         If Not keepFiles Then
             File.Delete(Path.Combine(Application.StartupPath, "settings.ini"))
             For Each name As String In {"alert_list.csv", "alert_list_sp.csv"}
-                File.WriteAllBytes(name, Text.Encoding.GetEncoding("shift_jis").GetBytes(
-                    """有効"",""Hit"",""運用局"",""周波数"",""運用地またはJCC(G)"",""モード"",""コメント"",""リポータ""" & vbCrLf))
+                File.WriteAllText(name, """有効"",""Hit"",""運用局"",""周波数"",""運用地またはJCC(G)"",""モード"",""コメント"",""リポータ""" & vbCrLf &
+                    String.Concat(Enumerable.Repeat("""False"",""IMG"","""","""","""","""","""",""""" & vbCrLf, 20)),
+                    Text.Encoding.GetEncoding("shift_jis"))
             Next
         End If
         Dim form As FormMain = Global.Alert_for_J_cluster2000.My.MyProject.Forms.FormMain
@@ -81,8 +82,8 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs an action that shows a message box, answers the box with the given result and
-    ''' returns its text (caption, then message), or Nothing when no box came.
+    ''' Runs an action that shows message boxes, answers each with the given result and returns
+    ''' their texts (caption: message, one a line), or Nothing when no box came.
     ''' </summary>
     Public Function AnswerMessageBox(action As Action, Optional answer As DialogResult = DialogResult.OK) As String
         Dim seen As String = Nothing
@@ -91,7 +92,7 @@ Friend Module Ui
                                          For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
                                              Dim message As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                              If message IsNot Nothing AndAlso open.Visible Then
-                                                 seen = open.Text & ": " & CStr(message.GetValue(open))
+                                                 seen &= If(seen Is Nothing, "", vbLf) & open.Text & ": " & CStr(message.GetValue(open))
                                                  open.DialogResult = answer
                                              End If
                                          Next
@@ -102,6 +103,23 @@ Friend Module Ui
         End Using
         Return seen
     End Function
+
+    ''' <summary>Runs an action that shows a modal form, inspects the form and closes it.</summary>
+    Public Sub WhileModal(action As Action, isIt As Func(Of Form, Boolean), inspect As Action(Of Form))
+        Using watcher As New System.Windows.Forms.Timer() With {.Interval = 50}
+            AddHandler watcher.Tick, Sub()
+                                         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                             If open.Visible AndAlso isIt(open) Then
+                                                 watcher.Stop()
+                                                 inspect(open)
+                                                 open.Close()
+                                             End If
+                                         Next
+                                     End Sub
+            watcher.Start()
+            action()
+        End Using
+    End Sub
 
     ''' <summary>Raises a control's protected On... event method, as the user's mouse would.</summary>
     Public Sub Raise(target As Control, method As String, e As EventArgs)

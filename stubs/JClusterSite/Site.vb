@@ -57,6 +57,7 @@ Public Class Site
 
     Private Sub Answer(context As HttpListenerContext)
         Dim request As HttpListenerRequest = context.Request
+        Console.WriteLine(request.HttpMethod & " " & request.Url.PathAndQuery)
         Dim form As NameValueCollection = New NameValueCollection()
         If request.HttpMethod = "POST" Then
             Using reader As New StreamReader(request.InputStream, Encoding.UTF8)
@@ -68,7 +69,7 @@ Public Class Site
             Case "/"
                 Send(context, "<h1>J-Cluster</h1><a href=""/request.aspx?parm=latest25"">最新25</a> <a href=""/request.aspx?parm=latest500"">記念局</a> <a href=""/submit"">submit</a> <a href=""/delete"">delete</a>")
             Case "/request.aspx"
-                Send(context, "<script>location.replace('/list.aspx?parm=" & HttpUtility.UrlEncode(parm) & "');</script>")
+                Send(context, "<script>addEventListener('load', function () { location.replace('/list.aspx?parm=" & HttpUtility.UrlEncode(parm) & "'); });</script>")
             Case "/list.aspx"
                 Send(context, ListPage(parm))
             Case "/submit"

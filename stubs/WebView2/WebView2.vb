@@ -114,6 +114,7 @@ Namespace Microsoft.Web.WebView2.Core
             Await core.socket.ConnectAsync(New Uri(pageUrl), CancellationToken.None).ConfigureAwait(False)
             Dim receiving As Task = core.ReceiveLoop()
             Await core.SendAsync("Page.enable", New Dictionary(Of String, Object)).ConfigureAwait(False)
+            Await core.SendAsync("Runtime.enable", New Dictionary(Of String, Object)).ConfigureAwait(False)
             Await core.SendAsync("Runtime.addBinding", New Dictionary(Of String, Object) From {{"name", BINDING}}).ConfigureAwait(False)
             Await core.SendAsync("Page.addScriptToEvaluateOnNewDocument", New Dictionary(Of String, Object) From {{"source", PAGE_SCRIPT}}).ConfigureAwait(False)
             Await core.SendAsync("Runtime.evaluate", New Dictionary(Of String, Object) From {{"expression", PAGE_SCRIPT}}).ConfigureAwait(False)
