@@ -14,7 +14,6 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Net
 Imports System.Text
-Imports System.Web
 
 Public Class Site
     ' Field order of a row: date, time, callsign, operation type, frequency (kHz), QTH code,
@@ -61,7 +60,10 @@ Public Class Site
         Dim form As NameValueCollection = New NameValueCollection()
         If request.HttpMethod = "POST" Then
             Using reader As New StreamReader(request.InputStream, Encoding.UTF8)
-                form = HttpUtility.ParseQueryString(reader.ReadToEnd(), Encoding.UTF8)
+                For Each pair As String In reader.ReadToEnd().Split("&"c)
+                    Dim nameValue As String() = pair.Split({"="c}, 2)
+                    If nameValue.Length = 2 Then form.Add(WebUtility.UrlDecode(nameValue(0)), WebUtility.UrlDecode(nameValue(1)))
+                Next
             End Using
         End If
         Dim parm As String = If(request.QueryString("parm"), "latest25")
@@ -69,7 +71,7 @@ Public Class Site
             Case "/"
                 Send(context, "<h1>J-Cluster</h1><a href=""/request.aspx?parm=latest25"">最新25</a> <a href=""/request.aspx?parm=latest500"">記念局</a> <a href=""/submit"">submit</a> <a href=""/delete"">delete</a>")
             Case "/request.aspx"
-                Send(context, "<script>addEventListener('load', function () { location.replace('/list.aspx?parm=" & HttpUtility.UrlEncode(parm) & "'); });</script>")
+                Send(context, "<script>addEventListener('load', function () { location.replace('/list.aspx?parm=" & WebUtility.UrlEncode(parm) & "'); });</script>")
             Case "/list.aspx"
                 Send(context, ListPage(parm))
             Case "/submit"
@@ -127,7 +129,7 @@ Public Class Site
         For Each spot As String() In rows.Skip(Math.Max(0, rows.Count - 25))
             page.Append("<tr>")
             For Each cell As String In spot
-                page.Append("<td>" & HttpUtility.HtmlEncode(cell) & "</td>")
+                page.Append("<td>" & WebUtility.HtmlEncode(cell) & "</td>")
             Next
             page.Append("</tr>")
         Next
