@@ -25,7 +25,7 @@ Public Class DialogSettings
     ''' Holds a trackbar value from 1 to 1000, concatenated straight into "setaudio ... volume to".
     ''' Being whole, it formats without a decimal separator, e.g. 500 gives "volume to 500".
     ''' </summary>
-    Public PvDblVolume As Double
+    Public PvDblVolume As Double = 1000
     Private PvStrSoundPlay As String
     Private PvBlCancelSound As Boolean
     Private PvBlSoundStatus As Boolean

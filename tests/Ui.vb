@@ -10,6 +10,9 @@ Imports Alert_for_J_cluster2000
 ''' </summary>
 Friend Module Ui
     Private ReadOnly work As New BlockingCollection(Of Action)
+    ' An exception the program leaves unhandled on the UI thread fails the test (instead of the
+    ' exception dialog holding the thread).
+    Private unhandled As Exception
     Private ReadOnly uiThread As Thread = StartThread()
 
     Private Function StartThread() As Thread
@@ -22,6 +25,7 @@ Friend Module Ui
             Next
         Next
         Dim t As New Thread(Sub()
+                                AddHandler Application.ThreadException, Sub(sender, e) unhandled = If(unhandled, e.Exception)
                                 For Each item As Action In work.GetConsumingEnumerable()
                                     item()
                                 Next
@@ -37,9 +41,11 @@ Friend Module Ui
         Using done As New ManualResetEventSlim()
             work.Add(Sub()
                          Try
+                             unhandled = Nothing
                              body()
+                             If unhandled IsNot Nothing Then Throw unhandled
                          Catch ex As Exception
-                             failure = ex
+                             failure = If(unhandled, ex)
                          Finally
                              done.Set()
                          End Try
@@ -70,7 +76,7 @@ Friend Module Ui
 
     Public Function WaitFor(condition As Func(Of Boolean), seconds As Double) As Boolean
         Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
-        While Not condition() AndAlso DateTime.Now < deadline
+        While Not condition() AndAlso DateTime.Now < deadline AndAlso unhandled Is Nothing
             Application.DoEvents()
             Thread.Sleep(10)
         End While

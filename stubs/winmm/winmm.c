@@ -1,6 +1,6 @@
 /*
  * Stand-in for winmm.dll (the Windows sound device), of which the program calls only
- * mciSendString. Built as libwinmm.so beside the program, where Mono finds it for
+ * mciSendString. Built as libwinmm.dll.so beside the program, where Mono finds it for
  * DllImport("winmm.dll"). It plays nothing: it keeps each alias's state (open, volume,
  * playing) and reports "playing" for as long as the opened WAV or MP3 file lasts, then
  * "stopped". Each command is written to standard error.
