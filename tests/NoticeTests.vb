@@ -135,10 +135,14 @@ Public Class NoticeTests
                                                                       End Sub)
                 SpotTests.WaitForNextMinute(form)
                 SpotTests.Post("JA1ABC", "7074", "FT8")
-                Assert.True(Ui.WaitFor(Function() log.ToString().Contains("LINE Notify token=abc"), 30))
+                ' The placeholder alarm lasts a second: it is watched for while the LINE message comes.
+                Dim alarmPlayed As Boolean
+                Assert.True(Ui.WaitFor(Function()
+                                           alarmPlayed = alarmPlayed OrElse Mode("AlermSound") = "playing"
+                                           Return alarmPlayed AndAlso log.ToString().Contains("LINE Notify token=abc")
+                                       End Function, 30))
                 Assert.Contains("LINE Notify token=abc message=☆Hit! Alert for J-Cluster☆彡" & vbCrLf & "JA1ABC  7,074.0 (FT8)  Tokyo", log.ToString())
                 Assert.Equal("JA1ABC  7,074.0 (FT8)  Tokyo", form.NotifyIconAlert.BalloonTipText)
-                Assert.True(Ui.WaitFor(Function() Mode("AlermSound") = "playing", 5))
                 Assert.True(Mini.Visible)
                 Assert.True(Ui.WaitFor(Function() Not form.TimerHitAlertListBlink.Enabled, 15))
                 Assert.True(SpotTests.IsHitIcon(Mini.PictureBoxHit.Image))

@@ -66,7 +66,8 @@ Namespace Microsoft.Web.WebView2.Core
         Private ReadOnly sendLock As New SemaphoreSlim(1)
         Private ReadOnly pending As New Dictionary(Of Integer, TaskCompletionSource(Of Dictionary(Of String, Object)))
         Private nextId As Integer
-        Private lastFrameFailed As Boolean
+        ' False while the page last committed has not been reported by NavigationCompleted.
+        Private pageReported As Boolean = True
 
         Private Sub New(owner As WinForms.WebView2, context As SynchronizationContext, browser As Process, profileDir As String)
             Me.owner = owner
@@ -201,10 +202,18 @@ Namespace Microsoft.Web.WebView2.Core
             Select Case CStr(data("method"))
                 Case "Page.frameNavigated"
                     Dim frame As Dictionary(Of String, Object) = CType(params("frame"), Dictionary(Of String, Object))
-                    If Not frame.ContainsKey("parentId") Then lastFrameFailed = frame.ContainsKey("unreachableUrl")
+                    If Not frame.ContainsKey("parentId") Then
+                        ' A page left (a script forwarding it) before chromium reported its load
+                        ' event still completes, once.
+                        If Not pageReported Then owner.OnNavigationCompleted(New CoreWebView2NavigationCompletedEventArgs(True, CoreWebView2WebErrorStatus.Unknown))
+                        ' An error page has already been reported by Navigate.
+                        pageReported = frame.ContainsKey("unreachableUrl")
+                    End If
                 Case "Page.loadEventFired"
-                    ' An error page has already been reported by Navigate.
-                    If Not lastFrameFailed Then owner.OnNavigationCompleted(New CoreWebView2NavigationCompletedEventArgs(True, CoreWebView2WebErrorStatus.Unknown))
+                    If Not pageReported Then
+                        pageReported = True
+                        owner.OnNavigationCompleted(New CoreWebView2NavigationCompletedEventArgs(True, CoreWebView2WebErrorStatus.Unknown))
+                    End If
                 Case "Runtime.bindingCalled"
                     If CStr(params("name")) = BINDING Then owner.OnWebMessageReceived(New CoreWebView2WebMessageReceivedEventArgs(CStr(params("payload"))))
             End Select
