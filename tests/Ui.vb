@@ -62,10 +62,9 @@ Friend Module Ui
         Global.Alert_for_J_cluster2000.My.MyProject.Forms.FormMini = Nothing
         If Not keepFiles Then
             File.Delete(Path.Combine(Application.StartupPath, "settings.ini"))
+            ' The empty list as the program ships it.
             For Each name As String In {"alert_list.csv", "alert_list_sp.csv"}
-                File.WriteAllText(name, """有効"",""Hit"",""運用局"",""周波数"",""運用地またはJCC(G)"",""モード"",""コメント"",""リポータ""" & vbCrLf &
-                    String.Concat(Enumerable.Repeat("""False"",""IMG"","""","""","""","""","""",""""" & vbCrLf, 20)),
-                    Text.Encoding.GetEncoding("shift_jis"))
+                File.Copy("empty_alert_list.csv", name, True)
             Next
         End If
         Dim form As FormMain = Global.Alert_for_J_cluster2000.My.MyProject.Forms.FormMain
