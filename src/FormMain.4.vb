@@ -94,8 +94,8 @@ Partial Public Class FormMain
         Dim strLine As String
 
         ' blHitAlertList is inverted: True means the rule failed at least one field for the
-        ' current spot, and a rule hits only while it stays False. It is reset only here, so a
-        ' rule that fails one spot stays failed for the later spots of the same call.
+        ' current spot, and a rule hits only while it stays False. It is reset here and again
+        ' for each rule when a new spot is checked.
         For i As Integer = 0 To FormMain.SET_ALERT_ARRAY
             blHitAlertList(i) = False
         Next
@@ -153,6 +153,7 @@ Partial Public Class FormMain
 
                 '値がSET_ALERT_ARRAY以下でstrCallsignTo(intArray) = ""を空値にすると繰返し解除とする
                 For intArray As Integer = 0 To FormMain.SET_ALERT_ARRAY
+                    blHitAlertList(intArray) = False
 
                     ' Column 0 holds the row's check box. An unchecked row is marked failed and
                     ' never alerts.
@@ -237,11 +238,11 @@ Partial Public Class FormMain
                                     blHitAlertList(intArray) = True
                                 End If
                             Case Else
-                                ' Other rule texts are plain substrings, so "14" also matches a
-                                ' 144 MHz spot such as "144,300.0".
-                                If strFreqSpot(start).IndexOf(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                                ' Other rule texts are matched at the start of the frequency, so
+                                ' "7," matches "7,074.0" but not a 437 MHz spot "437,100.0".
+                                If strFreqSpot(start).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
                                     blFreq(intArray) = True
-                                ElseIf strFreqSpot(start).IndexOf(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                                ElseIf Not strFreqSpot(start).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
                                     blHitAlertList(intArray) = True
                                 End If
                         End Select
@@ -455,17 +456,11 @@ Partial Public Class FormMain
 
                 End If
 
-                Dim i2 As Integer
-
-                ' Clears date, time and callsign in every slot, not just this one. Later spots in
-                ' the same pass therefore reach TaskDateTimeNow2 with Nothing for these three
-                ' fields.
-                For i2 = 0 To FormMain.SPOT_WATCHER_ARRAY
-
-                    strDateSpot(i2) = Nothing
-                    strTimeSpot(i2) = Nothing
-                    strCallsignToSpot(i2) = Nothing
-                Next
+                ' Clears date, time and callsign of this spot's slot only, so the later new spots
+                ' of the same pass are still checked.
+                strDateSpot(i) = Nothing
+                strTimeSpot(i) = Nothing
+                strCallsignToSpot(i) = Nothing
 
             Else
                 MsgBox("正しくデータ取得ができません。", MsgBoxStyle.Critical, "例外エラー")

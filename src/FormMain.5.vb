@@ -81,6 +81,7 @@ Partial Public Class FormMain
 
                 'JCluster スポット情報と照合する アラートリスト(配列)を回してスポット情報がアラートリストにあるか確認する
                 For count = 0 To SET_ALERT_ARRAY
+                    blHitAlertList(count) = False
                     ' チェックボックスがfalseならアラートとしない 空行の場合ループを抜ける
                     If DataGridViewSetAlertList.Rows(count).Cells(0).Value = False Then
 
@@ -167,12 +168,12 @@ Partial Public Class FormMain
                                     blHitAlertList(count) = True
                                 End If
                             ' Any other band arrives already turned into a prefix such as "7," or
-                            ' "14," by TimerSetAlertList_Tick. It is matched anywhere in the
-                            ' frequency text, not only at its start.
+                            ' "14," by TimerSetAlertList_Tick. It is matched at the start of the
+                            ' frequency text.
                             Case Else
-                                If strFreqSpot(ii).IndexOf(strFreq(count), StringComparison.OrdinalIgnoreCase) <> -1 Then
+                                If strFreqSpot(ii).StartsWith(strFreq(count), StringComparison.OrdinalIgnoreCase) Then
                                     blFreq(count) = True
-                                ElseIf strFreqSpot(ii).IndexOf(strFreq(count), StringComparison.OrdinalIgnoreCase) = -1 Then
+                                ElseIf Not strFreqSpot(ii).StartsWith(strFreq(count), StringComparison.OrdinalIgnoreCase) Then
                                     blHitAlertList(count) = True
                                 End If
                         End Select
@@ -342,13 +343,11 @@ Partial Public Class FormMain
                 End If
 
                 'ワイドスポット情報クリア
-                For ic As Integer = 0 To SPOT_WATCHER_ARRAY
-                    ' All 25 slots lose their date, time and callsign, not only slot ii, so the
-                    ' remaining iterations of the outer loop receive Nothing for these fields.
-                    strDateSpot(ic) = Nothing
-                    strTimeSpot(ic) = Nothing
-                    strCallsignToSpot(ic) = Nothing
-                Next
+                ' Only this spot's slot is cleared, so the later new spots of the fetch are still
+                ' checked.
+                strDateSpot(ii) = Nothing
+                strTimeSpot(ii) = Nothing
+                strCallsignToSpot(ii) = Nothing
             Else
                 MsgBox("正しくデータ取得ができません。", MsgBoxStyle.Critical, "例外エラー")
             End If
@@ -377,7 +376,7 @@ Partial Public Class FormMain
             ' The 1.9M, 3.5M and 28M to 2.4G labels stay as they are so SearhAlert can take its
             ' pattern branch. 7M to 24M become a kHz prefix with a comma, for example "14M"
             ' becomes "14,", which matches "14,074.0". A label kept here needs its own case in
-            ' SearhAlert, or it falls through to the plain substring match.
+            ' SearhAlert, or it falls through to the plain prefix match.
             Select Case strFreq(ic)
                 Case "1.9M"
                     strFreq(ic) = "1.9M"

@@ -2,6 +2,7 @@ Imports System.Collections.Specialized
 Imports System.Drawing
 Imports System.IO
 Imports System.Net
+Imports System.Reflection
 Imports Alert_for_J_cluster2000
 Imports JClusterSite
 
@@ -14,13 +15,25 @@ Public Class SpotTests
         Dim log As New StringWriter()
         Dim console As TextWriter = System.Console.Out
         System.Console.SetOut(log)
-        Dim site As New Site(18080)
+        site = New Site(18080)
         Try
             body(log)
         Finally
             site.Stop()
             System.Console.SetOut(console)
         End Try
+    End Sub
+
+    Private Shared site As Site
+
+    ''' <summary>Puts 7,074.0 kHz FT8 spots on the site stand-in at once, stamped as /submit stamps them, so one read of the list finds them all.</summary>
+    Private Shared Sub PostTogether(ParamArray callsigns As String())
+        Dim spots As List(Of String()) = CType(GetType(Site).GetField("spots", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(site), List(Of String()))
+        SyncLock spots
+            For Each callsign As String In callsigns
+                spots.Add({DateTime.Now.ToString("yyyy/MM/dd"), DateTime.Now.ToString("HH:mm"), callsign, "", "7,074.0", "1001", "Tokyo", "FT8", "", "", "JH1AAA", ""})
+            Next
+        End SyncLock
     End Sub
 
     Friend Shared Sub Post(callsign As String, freq As String, mode As String)
@@ -72,6 +85,22 @@ Public Class SpotTests
                 Assert.False(IsHitIcon(form.DataGridViewSetAlertList.Rows(1).Cells(1).Value))
                 Assert.True(Ui.WaitFor(Function() form.Text.Contains("更新情報なし"), 10))
                 Assert.Equal(2, form.RichTextBoxSpotInfo.Lines.Length)
+            End Sub))
+    End Sub
+
+    <Fact>
+    Public Sub EveryNewSpotOfOneReadIsCheckedAgainstTheRulesAfresh()
+        Ui.Run(Sub() WithSite(
+            Sub(log)
+                Post("JA1OLD", "7074", "FT8")
+                Dim form As FormMain = StartAlerting("JA1")
+                WaitForNextMinute(form)
+                PostTogether("JR2XYZ", "JA1ABC")
+                ' One search handles both: JA1ABC is listed with JR2XYZ and, although the rule
+                ' failed on JR2XYZ, it alerts.
+                Assert.True(Ui.WaitFor(Function() form.RichTextBoxSpotInfo.Text.Contains("JR2XYZ"), 30))
+                Assert.Contains(" | JA1ABC | ", form.RichTextBoxSpotInfo.Text)
+                Assert.Contains(" | JA1ABC | ", form.RichTextBoxAlertList.Text)
             End Sub))
     End Sub
 
