@@ -538,8 +538,8 @@ Partial Public Class FormMain
                 For Each strCell As String In arrRow
                     If blnNotFirst Then objCsvWriter.Write(",")
                     blnNotFirst = True
-                    'ダブルコーテーションをつける
-                    strCell = """" & strCell & """"
+                    'ダブルコーテーションをつける(中のダブルコーテーションは二重にする)
+                    strCell = """" & Replace(strCell, """", """""") & """"
                     objCsvWriter.Write(strCell)
                 Next
                 objCsvWriter.Write(vbCrLf)

@@ -47,13 +47,15 @@ Public Class ListTests
         Ui.Run(Sub()
                    Dim form As FormMain = Ui.StartProgram()
                    Assert.Null(Ui.AnswerMessageBox(Sub() form.RadioButtonNew25.Checked = True))
+                   form.TextBoxComment.Text = "POTA ""JA-0001"""
                    AddRule(form, "JA1")
                    Assert.Null(Ui.AnswerMessageBox(Sub() form.RadioButtonSpecialStation25.Checked = True))
                    Assert.Equal("", Text(form, 0, 2))
                    Assert.Contains("""JA1""", File.ReadAllText("alert_list.csv", ShiftJis))
                    AddRule(form, "8J1")
-                   form.RadioButtonNew25.Checked = True
+                   Assert.Null(Ui.AnswerMessageBox(Sub() form.RadioButtonNew25.Checked = True))
                    Assert.Equal("JA1", Cell(form, 0, 2))
+                   Assert.Equal("POTA ""JA-0001""", Cell(form, 0, 6))
                    Assert.Contains("""8J1""", File.ReadAllText("alert_list_sp.csv", ShiftJis))
                End Sub)
     End Sub
