@@ -415,6 +415,8 @@ Public Class DialogSettings
                 End If
             Else
                 Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                i = i + 1
+                PvStrPlayFilePath = PvStrFilePath(i)
                 PvStrPlayAliasName = PvStrAliasName(i)
                 TimerPlaySound.Enabled = True
                 TimerSoundStatus.Enabled = False
@@ -515,12 +517,13 @@ Public Class DialogSettings
         ''アラームサウンドが再生されていない場合
         If PvBlSoundStatus = False And PvBlSoundStatus = False Then
             ' Play is sent without "wait", so each call returns at once and the loop opens and
-            ' starts the next file immediately. A repeated character reuses its alias; that open
-            ' fails while the earlier one is still open, which ends the loop.
+            ' starts the next file immediately. Each alias is closed before it is opened, which
+            ' releases the device an earlier play or a repeated character left open under it.
             For i1 As Integer = 0 To arrayFilePath.Count - 1
 
                 'アラームサウンド後のサウンド再生のためにチェック用のタイマーを停止
                 TimerSoundStatus.Enabled = False
+                Call mciSendString("close " & aliasName(i1), Nothing, CInt(0), IntPtr.Zero)
                 'サウンドファイルを開く
                 If mciSendString(
                     "open """ & arrayFilePath(i1) &
@@ -535,10 +538,10 @@ Public Class DialogSettings
                     'アラームサウンド後のサウンド再生と判定するためにチェック用のタイマーをスタート
                     TimerSoundStatus.Enabled = True
 
-                    ' Within this handler only this branch stops the timer, and Connected is
-                    ' appended only after an ordinary last character. The reset keeps the next
-                    ' tick from rebuilding and replaying the list.
-                    If aliasName(i1) = "Connected" Then
+                    ' Within this handler only this branch stops the timer, on the last entry
+                    ' (Connected or a "?", "-" or "/"). The reset keeps the next tick from
+                    ' rebuilding and replaying the list.
+                    If i1 = arrayFilePath.Count - 1 Then
                         PvStrSoundPlay = ""
                         ReDim arrayFilePath(0)
                         ReDim aliasName(0)
