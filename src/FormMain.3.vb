@@ -22,7 +22,7 @@ Partial Public Class FormMain
         lineNotify.Open("POST", LINE_NOTIFY_URL, False)
         lineNotify.setRequestHeader("Authorization", "Bearer " & token)
         lineNotify.setRequestHeader("Content-Type", "application/x-www-form-urlencoded")
-        lineNotify.Send("message=" & message)
+        lineNotify.Send("message=" & WebUtility.UrlEncode(message))
     End Sub
 
     Private Function GetStatusCode(url As String) As HttpStatusCode
@@ -448,7 +448,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub ButtonAllDelete_Click(sender As Object, e As EventArgs) Handles ButtonAllDelete.Click
-        If MsgBox("ヒット条件全てを削除しますか ？", vbCritical + vbYesNo + vbQuestion, "Confirmation") = vbYes Then
+        If MsgBox("ヒット条件全てを削除しますか ？", vbYesNo + vbQuestion, "Confirmation") = vbYes Then
             If RadioButtonAlertOn.Checked Then
                 RadioButtonAlertOff.Checked = True
             End If

@@ -53,11 +53,14 @@ Public Class FormMini
     End Sub
 
     ''' <summary>
-    ''' Cancelling the close keeps this instance alive, so closing the window only hides it and it
-    ''' can be shown again later.
+    ''' Cancelling a close by the user or the program keeps this instance alive, so closing the
+    ''' window only hides it and it can be shown again later. A Windows shutdown or an application
+    ''' exit is not cancelled.
     ''' </summary>
     Private Sub FormMini_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        e.Cancel = True
-        Me.Visible = False
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Visible = False
+        End If
     End Sub
 End Class
