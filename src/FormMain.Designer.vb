@@ -270,7 +270,7 @@ Partial Class FormMain
         Me.ButtonAbortAlert.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.ButtonAbortAlert.Name = "ButtonAbortAlert"
         Me.ButtonAbortAlert.Size = New System.Drawing.Size(94, 21)
-        Me.ButtonAbortAlert.TabIndex = OPTION_BALOON_TIP
+        Me.ButtonAbortAlert.TabIndex = 11
         Me.ButtonAbortAlert.Text = "通知音停止"
         Me.ButtonAbortAlert.UseVisualStyleBackColor = True
         '
@@ -280,7 +280,7 @@ Partial Class FormMain
         Me.ButtonDeleteAlertHitList.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.ButtonDeleteAlertHitList.Name = "ButtonDeleteAlertHitList"
         Me.ButtonDeleteAlertHitList.Size = New System.Drawing.Size(84, 21)
-        Me.ButtonDeleteAlertHitList.TabIndex = OPTION_MINI_WINDOW
+        Me.ButtonDeleteAlertHitList.TabIndex = 10
         Me.ButtonDeleteAlertHitList.Text = "リスト削除"
         Me.ButtonDeleteAlertHitList.UseVisualStyleBackColor = True
         '
@@ -337,8 +337,8 @@ Partial Class FormMain
         Me.ButtonAllDelete.Location = New System.Drawing.Point(765, 7)
         Me.ButtonAllDelete.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.ButtonAllDelete.Name = "ButtonAllDelete"
-        Me.ButtonAllDelete.Size = New System.Drawing.Size(65, SPOT_WATCHER_ARRAY)
-        Me.ButtonAllDelete.TabIndex = OPTION_MINI_WINDOW
+        Me.ButtonAllDelete.Size = New System.Drawing.Size(65, 24)
+        Me.ButtonAllDelete.TabIndex = 10
         Me.ButtonAllDelete.Text = "全削除"
         Me.ButtonAllDelete.UseVisualStyleBackColor = True
         '
@@ -367,7 +367,7 @@ Partial Class FormMain
         Me.ButtonAlertListAllSelect.Location = New System.Drawing.Point(84, 7)
         Me.ButtonAlertListAllSelect.Name = "ButtonAlertListAllSelect"
         Me.ButtonAlertListAllSelect.Size = New System.Drawing.Size(75, 23)
-        Me.ButtonAlertListAllSelect.TabIndex = OPTION_BALOON_TIP
+        Me.ButtonAlertListAllSelect.TabIndex = 11
         Me.ButtonAlertListAllSelect.Text = "全有効"
         Me.ButtonAlertListAllSelect.UseVisualStyleBackColor = True
         '
@@ -523,7 +523,7 @@ Partial Class FormMain
         Me.TextBoxQthName.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.TextBoxQthName.Name = "TextBoxQthName"
         Me.TextBoxQthName.Size = New System.Drawing.Size(210, 20)
-        Me.TextBoxQthName.TabIndex = OPTION_BALOON_TIP
+        Me.TextBoxQthName.TabIndex = 11
         '
         'TextBoxCallsignTo
         '
@@ -653,7 +653,7 @@ Partial Class FormMain
         '
         'TimerSerchAlert
         '
-        Me.TimerSerchAlert.Interval = OPTION_MINI_WINDOW
+        Me.TimerSerchAlert.Interval = 10
         '
         'TimerSetAlertList
         '

@@ -71,10 +71,10 @@ Partial Public Class FormMain
                 icount1 += 1
         End Select
 
-        ' After the twelfth field icount1 equals 13; this constant serves here only as that count.
-        ' icount1 does not move past 13, so each later message stores nothing but still advances
-        ' icount2. icount2 stops at SPOT_WATCHER_ARRAY, which keeps it inside the arrays.
-        If icount1 = FormMain.OPTION_LINE_NOTIFY_TOKEN Then
+        ' After the twelfth field icount1 equals 13. icount1 does not move past 13, so each later
+        ' message stores nothing but still advances icount2. icount2 stops at SPOT_WATCHER_ARRAY,
+        ' which keeps it inside the arrays.
+        If icount1 = 13 Then
 
             If icount2 < FormMain.SPOT_WATCHER_ARRAY Then
                 icount2 += 1
