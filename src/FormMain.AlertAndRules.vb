@@ -234,8 +234,8 @@ Partial Public Class FormMain
         ' columns 1 to 7.
         DataGridViewSetAlertList.Columns.Add(Printable)
         DataGridViewSetAlertList.ColumnCount = 8
-        ' Twenty rows, indices 0 to 19. The loops that run to SET_ALERT_ARRAY and the bl(19)
-        ' arrays rely on this count.
+        ' Twenty rows, indices 0 to 19. The loops and the bl arrays that run to SET_ALERT_ARRAY rely
+        ' on this count.
         DataGridViewSetAlertList.RowCount = 20
         For intDefoAlertFreqColum As Integer = 0 To SET_ALERT_ARRAY
             DataGridViewSetAlertList.Rows(intDefoAlertFreqColum).Cells(1).Value = My.Resources.hit_blank '右マーク
@@ -264,7 +264,7 @@ Partial Public Class FormMain
         Select Case PvBlEditAlertNow
             Case True
                 If PvBlEditAlertNow = blValue Then
-                    Dim bl(19) As Boolean
+                    Dim bl(SET_ALERT_ARRAY) As Boolean
                     ' Edit mode writes the same inputs into every selected row.
                     For Each row As DataGridViewRow In DataGridViewSetAlertList.SelectedRows
                         bl(row.Index) = True
@@ -374,7 +374,7 @@ Partial Public Class FormMain
         ' The last index that still has a row below it to shift up from.
         Const DELETE_LINE_NO_MAX As Integer = 18
 
-        Dim bl(19) As Boolean
+        Dim bl(SET_ALERT_ARRAY) As Boolean
         If RadioButtonAlertOn.Checked Then
             RadioButtonAlertOff.Checked = True
         End If

@@ -220,8 +220,7 @@ Partial Public Class FormMain
         ' With a setting of 0, every hit icon in the grid and the mini window is cleared on the
         ' first tick and the timer stops.
         If DialogSettings.NumericUpDownDispHitIcon.Value = 0 Then   '消さない場合
-            ' 0 To 19 covers the same 20 rows as SET_ALERT_ARRAY.
-            For i As Integer = 0 To 19
+            For i As Integer = 0 To SET_ALERT_ARRAY
                 Me.DataGridViewSetAlertList.Rows(i).Cells(1).Value = My.Resources.hit_blank
             Next
             '---ミニの。
@@ -240,7 +239,7 @@ Partial Public Class FormMain
 
         iCountRemain = iCountRemain - 1         '1引く -1初期化もある
         If iCountRemain = 0 Then   '0の時にすべて消す。ブランクを入れた時に格納と表示区分を入れ替えると表示が乱れる
-            For i As Integer = 0 To 19
+            For i As Integer = 0 To SET_ALERT_ARRAY
                 Me.DataGridViewSetAlertList.Rows(i).Cells(1).Value = My.Resources.hit_blank
             Next
             FormMini.PictureBoxHit.Image = My.Resources.hit_blank

@@ -19,7 +19,7 @@ Partial Public Class FormMain
 
         Dim Ipos As Integer                '位置       
         '要素数修正     項目数
-        Const NUM As Integer = 14 + 1
+        Const NUM As Integer = OPTIONS_MAX + 1
         Dim StrReadOptions() As String
 
         ' Only a missing file is handled here. Other I/O errors leave this method as exceptions.
@@ -54,7 +54,7 @@ Partial Public Class FormMain
             '"="以降の内容をテキストボックスに設定
             '各種設定にチェックを入れる
             Select Case Ipos
-                Case 1
+                Case OPTION_SELECT_ALERT
                     StrOptionSelectedAlert = StrBuf(Ipos)
                     ' Values other than the ones listed leave the control as it was. The same
                     ' holds for each flag below.
@@ -64,7 +64,7 @@ Partial Public Class FormMain
                         Case "SP25"
                             Me.RadioButtonSpecialStation25.Checked = True
                     End Select
-                Case 2
+                Case OPTION_CLEAR_ALL_SET
                     StrOptionClearAllSet = StrBuf(Ipos)
                     Select Case StrOptionClearAllSet
                         Case "0"
@@ -72,16 +72,16 @@ Partial Public Class FormMain
                         Case "1"
                             Me.CheckBoxClearAllSet.Checked = True
                     End Select
-                Case 3
+                Case OPTION_SET_MODE
                     StrOptionSetMode = StrBuf(Ipos)
                     Me.ComboBoxMode.SelectedItem = StrOptionSetMode
-                Case 4
+                Case OPTION_DISP_HIT_ICON
                     ' The text is converted implicitly to Decimal. Non-numeric text throws, and a
                     ' value outside the NumericUpDown's Minimum to Maximum range throws
                     ' ArgumentOutOfRangeException. Neither is caught here.
                     DecOptionDispHitIcon = StrBuf(Ipos)
                     DialogSettings.NumericUpDownDispHitIcon.Value = DecOptionDispHitIcon
-                Case 5
+                Case OPTION_SELECTED_SOUND
                     StrOptionSettingAlertSound = StrBuf(Ipos)
                     Select Case StrOptionSettingAlertSound
                         Case "0"
@@ -89,7 +89,7 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.CheckBoxSelectedSound.Checked = True
                     End Select
-                Case 6
+                Case OPTION_SELECT_ALERM
                     StrOptionSelectedAlerm = StrBuf(Ipos)
                     Select Case StrOptionSelectedAlerm
                         Case "0"
@@ -97,7 +97,7 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.RadioButtonAlertAlermSound.Checked = True
                     End Select
-                Case 7
+                Case OPTION_SELECT_SOUND
                     StrOptionSelectedSound = StrBuf(Ipos)
                     Select Case StrOptionSelectedSound
                         Case "0"
@@ -105,7 +105,7 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.RadioButtonAlertSound.Checked = True
                     End Select
-                Case 8
+                Case OPTION_SELECT_ALERM_SOUND
                     StrOptionSelectedAlermSound = StrBuf(Ipos)
                     Select Case StrOptionSelectedAlermSound
                         Case "0"
@@ -113,12 +113,12 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.RadioButtonAlertAlermSoundAndSound.Checked = True
                     End Select
-                Case 9
+                Case OPTION_SELECT_SOUND_VOLUME
                     ' Convert.ToInt32 throws FormatException on empty or non-numeric text, and
                     ' TrackBar.Value throws when the number is outside its range.
                     IntOptionSelectedSoundVolume = Convert.ToInt32(StrBuf(Ipos))
                     DialogSettings.TrackBarAlertSoundVolume.Value = IntOptionSelectedSoundVolume
-                Case 10
+                Case OPTION_MINI_WINDOW
                     StrOptionSelectedMiniWindow = StrBuf(Ipos)
                     Select Case StrOptionSelectedMiniWindow
                         Case "0"
@@ -126,7 +126,7 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.CheckBoxAlertMiniWindow.Checked = True
                     End Select
-                Case 11
+                Case OPTION_BALOON_TIP
                     StrOptionSelectedBaloonTip = StrBuf(Ipos)
                     Select Case StrOptionSelectedBaloonTip
                         Case "0"
@@ -134,7 +134,7 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.CheckBoxAlertBaloonTip.Checked = True
                     End Select
-                Case 12
+                Case OPTION_LINE_NOTIFY
                     StrOptionSelectedLineNotify = StrBuf(Ipos)
                     Select Case StrOptionSelectedLineNotify
                         Case "0"
@@ -142,10 +142,10 @@ Partial Public Class FormMain
                         Case "1"
                             DialogSettings.CheckBoxAlertLineNotify.Checked = True
                     End Select
-                Case 13
+                Case OPTION_LINE_NOTIFY_TOKEN
                     StrOptionSelectedLineNotifyToken = StrBuf(Ipos)
                     DialogSettings.TextBoxLineNotifyToken.Text = StrOptionSelectedLineNotifyToken
-                Case 14
+                Case OPTION_AUTO_OPEN_FORM_MINI
                     StrOptionAutoOpenFormMini = StrBuf(Ipos)
                     Select Case StrOptionAutoOpenFormMini
                         Case "0"
@@ -329,7 +329,7 @@ Partial Public Class FormMain
     ''' </summary>
     Public Sub PlSaveOptions()
         ' Index 0 is unused. Entries 1 to 14 match the Case numbers in PlLoadOptions.
-        Dim StrSaveOptions(14) As String
+        Dim StrSaveOptions(OPTIONS_MAX) As String
 
 
         '各種設定
@@ -418,36 +418,36 @@ Partial Public Class FormMain
 
         ' The order of these keys is the file layout PlLoadOptions depends on. Only the position
         ' of each line is read back.
-        For IPos As Integer = 1 To 14
+        For IPos As Integer = 1 To OPTIONS_MAX
             'オプション設定書き込み
             Select Case IPos
-                Case 1
+                Case OPTION_SELECT_ALERT
                     StrSaveOptions(IPos) = "ALERT=" & StrOptionSelectedAlert
-                Case 2
+                Case OPTION_CLEAR_ALL_SET
                     StrSaveOptions(IPos) = "CLEAR_ALL=" & StrOptionClearAllSet
-                Case 3
+                Case OPTION_SET_MODE
                     StrSaveOptions(IPos) = "MODE=" & StrOptionSetMode
-                Case 4
+                Case OPTION_DISP_HIT_ICON
                     StrSaveOptions(IPos) = "HIT_ICON=" & DecOptionDispHitIcon
-                Case 5
+                Case OPTION_SELECTED_SOUND
                     StrSaveOptions(IPos) = "SET_SOUND=" & StrOptionSettingAlertSound
-                Case 6
+                Case OPTION_SELECT_ALERM
                     StrSaveOptions(IPos) = "ALERM=" & StrOptionSelectedAlerm
-                Case 7
+                Case OPTION_SELECT_SOUND
                     StrSaveOptions(IPos) = "SOUND=" & StrOptionSelectedSound
-                Case 8
+                Case OPTION_SELECT_ALERM_SOUND
                     StrSaveOptions(IPos) = "ALERM_SOUND=" & StrOptionSelectedAlermSound
-                Case 9
+                Case OPTION_SELECT_SOUND_VOLUME
                     StrSaveOptions(IPos) = "ALERM_SOUND_VOLUME=" & IntOptionSelectedSoundVolume
-                Case 10
+                Case OPTION_MINI_WINDOW
                     StrSaveOptions(IPos) = "MINI_WINDOW=" & StrOptionSelectedMiniWindow
-                Case 11
+                Case OPTION_BALOON_TIP
                     StrSaveOptions(IPos) = "BALOON_TIP=" & StrOptionSelectedBaloonTip
-                Case 12
+                Case OPTION_LINE_NOTIFY
                     StrSaveOptions(IPos) = "NOTIFY=" & StrOptionSelectedLineNotify
-                Case 13
+                Case OPTION_LINE_NOTIFY_TOKEN
                     StrSaveOptions(IPos) = "TOKEN=" & StrOptionSelectedLineNotifyToken
-                Case 14
+                Case OPTION_AUTO_OPEN_FORM_MINI
                     StrSaveOptions(IPos) = "OPEN_MINI=" & StrOptionAutoOpenFormMini
             End Select
             '追記モード(True)で書き込む
@@ -619,7 +619,7 @@ Partial Public Class FormMain
                             ' fewer than 20 rows throws here; the empty Catch ends the blanking at
                             ' that row and the reload still runs.
                             For IPos As Integer = 0 To SET_ALERT_ARRAY
-                                For IPos2 As Integer = 0 To 7
+                                For IPos2 As Integer = 0 To SET_ALERT_LIST_CELLS
                                     Select Case IPos2
                                         Case 0, 2, 3, 4, 5, 6, 7
 
@@ -647,7 +647,7 @@ Partial Public Class FormMain
                             ' Same clearing as SWITCH_NEW25, followed by a reload from the SP25
                             ' file.
                             For IPos As Integer = 0 To SET_ALERT_ARRAY
-                                For IPos2 As Integer = 0 To 7
+                                For IPos2 As Integer = 0 To SET_ALERT_LIST_CELLS
                                     Select Case IPos2
                                         Case 0, 2, 3, 4, 6, 5, 7
 
