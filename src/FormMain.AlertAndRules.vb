@@ -68,13 +68,13 @@ Partial Public Class FormMain
     End Sub
     Private Sub SearchAlertSel()
         ' The two searches take turns, one per call. Any value other than 0 or 1 runs neither
-        ' search. Switching the alert on resets the value to 0, so SearhAlert always runs first.
+        ' search. Switching the alert on resets the value to 0, so SearchAlert always runs first.
         Select Case PvIntAlertSel
             Case 0
-                SearhAlert()
+                SearchAlert()
                 PvIntAlertSel = 1
             Case 1
-                SearhAlert2()
+                SearchAlert2()
                 PvIntAlertSel = 0
         End Select
     End Sub
@@ -89,9 +89,6 @@ Partial Public Class FormMain
     ''' on strDate.
     ''' </summary>
     Private Function TaskDateTimeNow1(strDate As String, strTime As String, strCallsign As String, intCountArray As Integer) As Boolean
-        Static StaticDateTimeArray(24) As Date
-        Static StaticStringArray(24) As String
-
         ' Assigning Nothing to dtDateTime, as both alert radio handlers do, gives the minimum
         ' date. The first call after that takes the current time as the reference.
         If dtDateTime.ToString("yyyy/MM/dd HH:mm:ss") = "0001/01/01 00:00:00" Then dtDateTime = DateTime.Now   '0001/01/01 00:00:00の判定(ロード直後の条件判断で異常が起きる為)
@@ -137,9 +134,6 @@ Partial Public Class FormMain
     ''' move one reference time.
     ''' </summary>
     Private Function TaskDateTimeNow2(strDate As String, strTime As String, strCallsign As String, intCountArray As Integer) As Boolean
-        Static StaticDateTimeArraySecond(24) As Date
-        Static StaticStringArraySecond(24) As String
-
         ' As in TaskDateTimeNow1, the minimum date is replaced by the current time before any
         ' comparison.
         If dtDateTime.ToString("yyyy/MM/dd HH:mm:ss") = "0001/01/01 00:00:00" Then dtDateTime = DateTime.Now   '0001/01/01 00:00:00の判定(ロード直後の条件判断で異常が起きる為)
@@ -179,11 +173,8 @@ Partial Public Class FormMain
 
     Private Sub RadioButtonAlertOff_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonAlertOff.CheckedChanged
         If RadioButtonAlertOff.Checked = True Then
-            Static StaticBoolSecond As Boolean
-            StaticBoolSecond = True
-            ' StaticBoolSecond is True at this test, so only bl2ndTask decides the navigation.
             ' CoreWebView2 must already be initialised here.
-            If StaticBoolSecond = False Or bl2ndTask = True Then WebView2Main.CoreWebView2.Navigate("file://" & System.Windows.Forms.Application.StartupPath & "/html/temp.html")
+            If bl2ndTask = True Then WebView2Main.CoreWebView2.Navigate("file://" & System.Windows.Forms.Application.StartupPath & "/html/temp.html")
             TimerTaskSpot.Enabled = False
             RadioButtonNew25.Enabled = True
             RadioButtonSpecialStation25.Enabled = True
@@ -229,16 +220,16 @@ Partial Public Class FormMain
         InitializeAsync()
         '初期起動時にWebView2の初期化
 
-        Dim Printable As New DataGridViewCheckBoxColumn
+        Dim ColumnCheck As New DataGridViewCheckBoxColumn
         ' The checkbox column is added first, so it is column 0. ColumnCount then adds text
         ' columns 1 to 7.
-        DataGridViewSetAlertList.Columns.Add(Printable)
+        DataGridViewSetAlertList.Columns.Add(ColumnCheck)
         DataGridViewSetAlertList.ColumnCount = 8
         ' Twenty rows, indices 0 to 19. The loops and the bl arrays that run to SET_ALERT_ARRAY rely
         ' on this count.
         DataGridViewSetAlertList.RowCount = 20
-        For intDefoAlertFreqColum As Integer = 0 To SET_ALERT_ARRAY
-            DataGridViewSetAlertList.Rows(intDefoAlertFreqColum).Cells(1).Value = My.Resources.hit_blank '右マーク
+        For intArray As Integer = 0 To SET_ALERT_ARRAY
+            DataGridViewSetAlertList.Rows(intArray).Cells(1).Value = My.Resources.hit_blank '右マーク
         Next
         FormMini.Show()
         FormMini.Visible = False
@@ -249,7 +240,6 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub ButtonSet_Click(sender As Object, e As EventArgs) Handles ButtonSet.Click
-        Dim blValue As Boolean = True
         If RadioButtonAlertOn.Checked Then
             ' Alert is switched off before the list is edited, so no search runs against a
             ' half-written row.
@@ -263,7 +253,7 @@ Partial Public Class FormMain
         End If
         Select Case PvBlEditAlertNow
             Case True
-                If PvBlEditAlertNow = blValue Then
+                If PvBlEditAlertNow = True Then
                     Dim bl(SET_ALERT_ARRAY) As Boolean
                     ' Edit mode writes the same inputs into every selected row.
                     For Each row As DataGridViewRow In DataGridViewSetAlertList.SelectedRows

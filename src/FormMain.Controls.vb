@@ -26,7 +26,7 @@ Partial Class FormMain
     Friend WithEvents GroupBox6 As GroupBox
     Friend WithEvents ButtonSet As Button
     Friend WithEvents TimerTaskSpot As Timer
-    Friend WithEvents TimerSerchAlert As Timer
+    Friend WithEvents TimerSearchAlert As Timer
     Friend WithEvents TimerSetAlertList As Timer
     Friend WithEvents TextBoxCallsignTo As TextBox
     Friend WithEvents Label3 As Label

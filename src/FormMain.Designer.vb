@@ -64,7 +64,7 @@ Partial Class FormMain
         Me.ColumnComment = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColumnReporter = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.TimerTaskSpot = New System.Windows.Forms.Timer(Me.components)
-        Me.TimerSerchAlert = New System.Windows.Forms.Timer(Me.components)
+        Me.TimerSearchAlert = New System.Windows.Forms.Timer(Me.components)
         Me.TimerSetAlertList = New System.Windows.Forms.Timer(Me.components)
         Me.NotifyIconAlert = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.TimerHitAlertListBlink = New System.Windows.Forms.Timer(Me.components)
@@ -651,9 +651,9 @@ Partial Class FormMain
         Me.ColumnReporter.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.ColumnReporter.Width = 70
         '
-        'TimerSerchAlert
+        'TimerSearchAlert
         '
-        Me.TimerSerchAlert.Interval = 10
+        Me.TimerSearchAlert.Interval = 10
         '
         'TimerSetAlertList
         '

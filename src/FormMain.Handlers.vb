@@ -26,8 +26,8 @@ Partial Public Class FormMain
         Const BL_HIT_BLANK As Boolean = True
         ' Per-row state that lasts between ticks: the phase flag and the tick count of the current
         ' run.
-        Static StaticBoolArray(SET_ALERT_ARRAY) As Boolean
-        Static StaticIntArray(SET_ALERT_ARRAY) As Integer
+        Static StaticBlHitShown(SET_ALERT_ARRAY) As Boolean
+        Static StaticIntBlinkCount(SET_ALERT_ARRAY) As Integer
 
         ' While the return-to-main checkbox is ticked, the mini window is closed on every tick.
         If FormMini.CheckBoxOpenMainWindowAuto.Checked = True Then  'ミニ表示が有効で'メインに戻るが有効なら
@@ -39,7 +39,7 @@ Partial Public Class FormMain
             FormMini.ButtonAbortAlert.Visible = True
         End If
 
-        Static StaticCounterThird As Integer
+        Static StaticIntSelectedRow As Integer
 
         ' Rows 0 to 19 are used, so the grid must hold at least 20 rows and blHitAlertList at
         ' least 20 elements before this timer runs. Only rows whose flag is False and whose
@@ -51,21 +51,21 @@ Partial Public Class FormMain
                 ' rises in both phases. Hits fall at counts 0, 2 … 14 and blanks at 1, 3 … 13, so
                 ' a row shows 8 hits and 7 blanks, then reaches 15 in the blank phase and ends on
                 ' a steady hit.
-                Select Case StaticBoolArray(i)    'ヒット
+                Select Case StaticBlHitShown(i)    'ヒット
                     Case BL_HIT_BLANK   'フラグがtrueの時にヒットブランクを描画
-                        If StaticIntArray(i) < 15 Then
+                        If StaticIntBlinkCount(i) < 15 Then
                             Me.DataGridViewSetAlertList.Rows(i).Cells(1).Value = My.Resources.hit_blank     'ヒットを消す
 
                             If DialogSettings.CheckBoxAlertMiniWindow.Checked = True Then
                                 FormMini.PictureBoxHit.Image = My.Resources.hit_blank
                             End If
 
-                            StaticIntArray(i) += 1  'ここでラップか？
+                            StaticIntBlinkCount(i) += 1  'ここでラップか？
                             ' The interval is shared by all rows, so the last row handled in the
                             ' loop sets the next delay. A blank stays 500 ms and a hit 200 ms.
                             Me.TimerHitAlertListBlink.Interval = 500
-                            StaticBoolArray(i) = False
-                        ElseIf StaticIntArray(i) = 15 Then
+                            StaticBlHitShown(i) = False
+                        ElseIf StaticIntBlinkCount(i) = 15 Then
                             ' ----既存--2023.09.23---
                             Me.DataGridViewSetAlertList.Rows(i).Cells(1).Value = My.Resources.hit
 
@@ -77,17 +77,17 @@ Partial Public Class FormMain
                             ' The selection moves only when the finishing row lies on the other
                             ' side of row 15 from the last selected one. Since the static starts
                             ' at 0, the first selection happens only for rows 15 to 19.
-                            If StaticCounterThird < 15 And i >= 15 Then
+                            If StaticIntSelectedRow < 15 And i >= 15 Then
                                 Me.DataGridViewSetAlertList.Rows(i).Cells(1).Selected = True
-                                StaticCounterThird = i
-                            ElseIf StaticCounterThird >= 15 And i < 15 Then
+                                StaticIntSelectedRow = i
+                            ElseIf StaticIntSelectedRow >= 15 And i < 15 Then
                                 Me.DataGridViewSetAlertList.Rows(i).Cells(1).Selected = True
-                                StaticCounterThird = i
+                                StaticIntSelectedRow = i
                             End If
 
                             ' Reset so the next run starts again from count 0 in the hit phase.
-                            StaticIntArray(i) = 0   'ブランクにするカウンターSET
-                            StaticBoolArray(i) = False             'ヒットブランク変数をtrueからfalseに変えているか
+                            StaticIntBlinkCount(i) = 0   'ブランクにするカウンターSET
+                            StaticBlHitShown(i) = False             'ヒットブランク変数をtrueからfalseに変えているか
 
                             ' Zero makes the first TimerCloseHitIcon tick load a fresh countdown
                             ' instead of counting down.
@@ -102,8 +102,8 @@ Partial Public Class FormMain
                         If DialogSettings.CheckBoxAlertMiniWindow.Checked = True Then
                             FormMini.PictureBoxHit.Image = My.Resources.hit
                         End If
-                        StaticBoolArray(i) = True
-                        StaticIntArray(i) += 1  'ここでラップか？
+                        StaticBlHitShown(i) = True
+                        StaticIntBlinkCount(i) += 1  'ここでラップか？
                         Me.TimerHitAlertListBlink.Interval = 200
                 End Select
             End If
@@ -302,14 +302,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub ButtonEdit_Click(sender As Object, e As EventArgs) Handles ButtonEdit.Click
-        Dim LIstGuidSelect(19) As Boolean
-        Static StaticBoolFifth As Boolean
-        Static StaticStringFifth As String
-        Static StaticStringSixth As String
-        Static StaticStringSeventh As String
-        Static StaticStringEighth As String
-        Static StaticStringNinth As String
-        Static StaticStringTenth As String
+        Dim blSelectedRow(SET_ALERT_ARRAY) As Boolean
 
         ' Alerts are switched off before a row is loaded for editing.
         If RadioButtonAlertOn.Checked = True Then
@@ -318,30 +311,22 @@ Partial Public Class FormMain
 
         '選択されている行を取得する
         For Each dgvr As DataGridViewRow In Me.DataGridViewSetAlertList.SelectedRows
-            LIstGuidSelect(dgvr.Index) = True
+            blSelectedRow(dgvr.Index) = True
         Next
 
 
         ' Only the lowest-index selected row is loaded, and Exit For ignores the rest. Columns 2
         ' to 7 fill the input fields, and PvBlEditAlertNow is set only when a row is selected.
         For i = 0 To SET_ALERT_ARRAY
-            If LIstGuidSelect(i) = True Then
-                StaticBoolFifth = Me.DataGridViewSetAlertList.Rows(i).Cells(0).Value
-                StaticStringFifth = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(2).Value)
-                StaticStringSixth = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(3).Value)
-                StaticStringSeventh = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(4).Value)
-                StaticStringEighth = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(5).Value)
-                StaticStringNinth = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(6).Value)
-                StaticStringTenth = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(7).Value)
-
+            If blSelectedRow(i) = True Then
                 PvBlEditAlertNow = True
 
-                Me.TextBoxCallsignTo.Text = StaticStringFifth
-                Me.ComboBoxFreq.Text = StaticStringSixth
-                Me.TextBoxQthName.Text = StaticStringSeventh
-                Me.ComboBoxMode.Text = StaticStringEighth
-                Me.TextBoxComment.Text = StaticStringNinth
-                Me.TextBoxCallsignFrom.Text = StaticStringTenth
+                Me.TextBoxCallsignTo.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(2).Value)
+                Me.ComboBoxFreq.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(3).Value)
+                Me.TextBoxQthName.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(4).Value)
+                Me.ComboBoxMode.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(5).Value)
+                Me.TextBoxComment.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(6).Value)
+                Me.TextBoxCallsignFrom.Text = CStr(Me.DataGridViewSetAlertList.Rows(i).Cells(7).Value)
 
                 Exit For
             End If

@@ -15,9 +15,9 @@ Partial Public Class FormMain
 
     ' アラートビープ音連続発生防止のためのフラグ
 
-    Private Sub SearhAlert()
-        Static StaticStringThird As String
-        Static StaticStringFourth As String
+    Private Sub SearchAlert()
+        Static StaticStrSpotInfo As String
+        Static StaticStrAlertList As String
         Dim blHitOnce As Boolean
         Dim blHitTweet As Boolean
         Dim ii As Integer = 0
@@ -63,9 +63,9 @@ Partial Public Class FormMain
                 If Me.RichTextBoxSpotInfo.TextLength = 0 Then
                     Me.RichTextBoxSpotInfo.Text = Me.strTimeSpot(ii) & " | " & Me.strCallsignToSpot(ii) & " | " & Me.strFreqSpot(ii) & " (" & Me.strModeSpot(ii) & ") | " & Me.strQthNameSpot(ii) & " [" & Me.strQthSpot(ii) & " ]"
                 ElseIf Me.RichTextBoxSpotInfo.TextLength > 0 Then
-                    StaticStringThird = RichTextBoxSpotInfo.Text
+                    StaticStrSpotInfo = RichTextBoxSpotInfo.Text
                     Me.RichTextBoxSpotInfo.Clear()
-                    Me.RichTextBoxSpotInfo.Text = StaticStringThird & vbCrLf & Me.strTimeSpot(ii) & " | " & Me.strCallsignToSpot(ii) & " | " & Me.strFreqSpot(ii) & " (" & Me.strModeSpot(ii) & ") | " & Me.strQthNameSpot(ii) & " [" & Me.strQthSpot(ii) & " ]"
+                    Me.RichTextBoxSpotInfo.Text = StaticStrSpotInfo & vbCrLf & Me.strTimeSpot(ii) & " | " & Me.strCallsignToSpot(ii) & " | " & Me.strFreqSpot(ii) & " (" & Me.strModeSpot(ii) & ") | " & Me.strQthNameSpot(ii) & " [" & Me.strQthSpot(ii) & " ]"
 
                     RichTextBoxSpotInfo.SelectionStart = RichTextBoxSpotInfo.TextLength
                     RichTextBoxSpotInfo.Select()
@@ -237,19 +237,19 @@ Partial Public Class FormMain
                                 If RichTextBoxAlertList.TextLength = 0 Then
                                     RichTextBoxAlertList.Text = strDateSpot(ii) & " " & strTimeSpot(ii) & " | " & strCallsignToSpot(ii) & " | " & strFreqSpot(ii) & " | " & strQthNameSpot(ii) & " [" & strQthSpot(ii) & " ] (" & strModeSpot(ii) & ") | " & strCommentsSpot(ii) & " | " & strCallSignFromSpot(ii) & " [" & strQthFromSpot(ii) & " ]"
 
-                                    StaticStringFourth = RichTextBoxAlertList.Text
+                                    StaticStrAlertList = RichTextBoxAlertList.Text
                                     ' PvStrAlertSpot holds the "date time | " prefix of this hit.
                                     ' The colouring below finds this hit's lines by it.
                                     PvStrAlertSpot = strDateSpot(ii) & " " & strTimeSpot(ii) & " | "
 
                                 ElseIf RichTextBoxAlertList.TextLength > 0 Then
 
-                                    StaticStringFourth = RichTextBoxAlertList.Text
+                                    StaticStrAlertList = RichTextBoxAlertList.Text
                                     RichTextBoxAlertList.Clear()
                                     ' The newest hit goes on top, so the history reads newest
                                     ' first, while RichTextBoxSpotInfo appends new spots at the
                                     ' bottom and scrolls to them.
-                                    RichTextBoxAlertList.Text = strDateSpot(ii) & " " & strTimeSpot(ii) & " | " & strCallsignToSpot(ii) & " | " & strFreqSpot(ii) & " | " & strQthNameSpot(ii) & " [" & strQthSpot(ii) & " ] (" & strModeSpot(ii) & ") | " & strCommentsSpot(ii) & " | " & strCallSignFromSpot(ii) & " [" & strQthFromSpot(ii) & " ]" & vbCrLf & StaticStringFourth
+                                    RichTextBoxAlertList.Text = strDateSpot(ii) & " " & strTimeSpot(ii) & " | " & strCallsignToSpot(ii) & " | " & strFreqSpot(ii) & " | " & strQthNameSpot(ii) & " [" & strQthSpot(ii) & " ] (" & strModeSpot(ii) & ") | " & strCommentsSpot(ii) & " | " & strCallSignFromSpot(ii) & " [" & strQthFromSpot(ii) & " ]" & vbCrLf & StaticStrAlertList
                                     PvStrAlertSpot = strDateSpot(ii) & " " & strTimeSpot(ii) & " | "
 
                                 End If
@@ -354,7 +354,7 @@ Partial Public Class FormMain
         Next
     End Sub
 
-    Private Sub TimerSerchAlert_Tick(sender As Object, e As EventArgs) Handles TimerSerchAlert.Tick
+    Private Sub TimerSearchAlert_Tick(sender As Object, e As EventArgs) Handles TimerSearchAlert.Tick
 
     End Sub
 #Region "TimerSetAlertList"
@@ -373,10 +373,10 @@ Partial Public Class FormMain
             strSelected(ic) = CStr(DataGridViewSetAlertList.Rows(ic).Cells(0).Value)
             strCallsignTo(ic) = CStr(DataGridViewSetAlertList.Rows(ic).Cells(2).Value)
             strFreq(ic) = CStr(DataGridViewSetAlertList.Rows(ic).Cells(3).Value)
-            ' The 1.9M, 3.5M and 28M to 2.4G labels stay as they are so SearhAlert can take its
+            ' The 1.9M, 3.5M and 28M to 2.4G labels stay as they are so SearchAlert can take its
             ' pattern branch. 7M to 24M become a kHz prefix with a comma, for example "14M"
             ' becomes "14,", which matches "14,074.0". A label kept here needs its own case in
-            ' SearhAlert, or it falls through to the plain prefix match.
+            ' SearchAlert, or it falls through to the plain prefix match.
             Select Case strFreq(ic)
                 Case "1.9M"
                     strFreq(ic) = "1.9M"
@@ -456,23 +456,23 @@ Partial Public Class FormMain
     ' WebView2がナビゲーション完了時
 
     Private Sub WebView2Main_NavigationCompleted(ByVal sender As Object, ByVal e As CoreWebView2NavigationCompletedEventArgs) Handles WebView2Main.NavigationCompleted 'WebView2完了イベント
-        Static StaticBoolFourth As Boolean
+        Static StaticBlFirstCompleted As Boolean
 
         ' Completions are counted only while alerting is on and TimerTaskSpot is stopped; any
         ' other completion leaves the toggle unchanged.
         If RadioButtonAlertOn.Checked = True And TimerTaskSpot.Enabled = False Then
 
-            ' StaticBoolFourth keeps its value across calls and flips on each counted completion.
-            ' The first sets PvBlUnenableAccessSite; the second clears it and starts
+            ' StaticBlFirstCompleted keeps its value across calls and flips on each counted
+            ' completion. The first sets PvBlUnenableAccessSite; the second clears it and starts
             ' TimerTaskSpot2, so TimerTaskSpot2 starts on every second completion.
-            If StaticBoolFourth = False Then
+            If StaticBlFirstCompleted = False Then
                 ' サイトにアクセスできない対応 '★20210505
-                StaticBoolFourth = True
+                StaticBlFirstCompleted = True
                 PvBlUnenableAccessSite = True
-            ElseIf StaticBoolFourth = True Then
+            ElseIf StaticBlFirstCompleted = True Then
                 PvBlUnenableAccessSite = False
                 TimerTaskSpot2.Enabled = True
-                StaticBoolFourth = False
+                StaticBlFirstCompleted = False
             End If
 
             ' Only CannotConnect switches alerting off; other error statuses leave it on.
@@ -494,7 +494,7 @@ Partial Public Class FormMain
     Private Sub DataGridViewSetAlertList_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewSetAlertList.CellContentClick
         ' A content click in any column of a row toggles column 0. A row can be switched on only
         ' when its callsign cell (column 2) is filled, which keeps the callsign match in
-        ' SearhAlert from receiving Nothing. Any exception, such as one from a row index outside
+        ' SearchAlert from receiving Nothing. Any exception, such as one from a row index outside
         ' the grid, ends the handler without a message.
         Try
             '未チェックであれば

@@ -85,11 +85,10 @@ Partial Public Class FormMain
     End Sub
 
 
-    Private Sub SearhAlert2()
+    Private Sub SearchAlert2()
 
         Dim blHitAlertNow As Boolean
         Dim blHitCompletion As Boolean
-        Dim start As Integer = 0
         Dim intLen As Integer
         Dim strLine As String
 
@@ -124,29 +123,29 @@ Partial Public Class FormMain
                 FormMini.Text = Date.Now.ToString("HH:mm:ss") & " (更新あり)"
 
                 If RichTextBoxSpotInfo.TextLength = 0 Then
-                    RichTextBoxSpotInfo.Text = strTimeSpot(start) &
-                        " | " & strCallsignToSpot(start) & " | " & strFreqSpot(start) & " (" & strModeSpot(start) & ") | " & strQthNameSpot(start) & _
-                        " [" & strQthSpot(start) & " ]"
+                    RichTextBoxSpotInfo.Text = strTimeSpot(i) &
+                        " | " & strCallsignToSpot(i) & " | " & strFreqSpot(i) & " (" & strModeSpot(i) & ") | " & strQthNameSpot(i) & _
+                        " [" & strQthSpot(i) & " ]"
 
                 ElseIf RichTextBoxSpotInfo.TextLength > 0 Then
 
                     ' Holds the previous log text so the new spot is appended at the bottom; the
                     ' view then scrolls to the end.
-                    Static StaticStringFirst As String
+                    Static StaticStrSpotInfo As String
 
-                    StaticStringFirst = RichTextBoxSpotInfo.Text
+                    StaticStrSpotInfo = RichTextBoxSpotInfo.Text
                     RichTextBoxSpotInfo.Clear()
-                    RichTextBoxSpotInfo.Text = StaticStringFirst & vbCrLf & strTimeSpot(start) & _
-                        " | " & strCallsignToSpot(start) & " | " & strFreqSpot(start) & " (" & strModeSpot(start) & ") | " & strQthNameSpot(start) & _
-                        " [" & strQthSpot(start) & " ]"
+                    RichTextBoxSpotInfo.Text = StaticStrSpotInfo & vbCrLf & strTimeSpot(i) & _
+                        " | " & strCallsignToSpot(i) & " | " & strFreqSpot(i) & " (" & strModeSpot(i) & ") | " & strQthNameSpot(i) & _
+                        " [" & strQthSpot(i) & " ]"
 
                     RichTextBoxSpotInfo.SelectionStart = RichTextBoxSpotInfo.TextLength
                     RichTextBoxSpotInfo.Select()
                     RichTextBoxSpotInfo.ScrollToCaret()
                 End If
 
-                PvStrPastCallsignTo = strCallsignToSpot(start)
-                PvIntCountArray = start
+                PvStrPastCallsignTo = strCallsignToSpot(i)
+                PvIntCountArray = i
 
                 dtDateTime = dateTimeSpot
                 blHitAlertNow = True
@@ -173,10 +172,10 @@ Partial Public Class FormMain
                         ' string returns 0. A Nothing field throws instead, so checked rows need
                         ' every field set, even if only to "ALL".
                         If strCallsignTo(intArray) = "ALL" Or _
-                            strCallsignToSpot(start).IndexOf(strCallsignTo(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            strCallsignToSpot(i).IndexOf(strCallsignTo(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
 
                             blCallsignTo(intArray) = True
-                        ElseIf strCallsignToSpot(start).IndexOf(strCallsignTo(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                        ElseIf strCallsignToSpot(i).IndexOf(strCallsignTo(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
                             blHitAlertList(intArray) = True
                         End If
 
@@ -188,37 +187,37 @@ Partial Public Class FormMain
                                 ' The band patterns read the spot frequency as kHz text with comma
                                 ' separators. "1,910.0" matches here, while "18,068.0" does not,
                                 ' because the comma must follow the 1 directly.
-                                If Regex.IsMatch(strFreqSpot(start), "^1,[8-9]") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^1,[8-9]") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "3.5M"
-                                If Regex.IsMatch(strFreqSpot(start), "^3,[5-8]") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^3,[5-8]") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "28M"
-                                If Regex.IsMatch(strFreqSpot(start), "^2[8-9],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^2[8-9],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "50M"
-                                If Regex.IsMatch(strFreqSpot(start), "^5[0-3],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^5[0-3],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "144M"
-                                If Regex.IsMatch(strFreqSpot(start), "^14[4-5],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^14[4-5],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "430M"
-                                If Regex.IsMatch(strFreqSpot(start), "^43[0-9],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^43[0-9],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
@@ -226,13 +225,13 @@ Partial Public Class FormMain
                             Case "1.2G"
                                 ' Example: "1,294,000.0" matches here. The 1.9M pattern rejects it
                                 ' because the digit after its first comma is 2.
-                                If Regex.IsMatch(strFreqSpot(start), "^1,2[6-9}][0-9],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^1,2[6-9}][0-9],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
                                 End If
                             Case "2.4G"
-                                If Regex.IsMatch(strFreqSpot(start), "^2,4[0-4][0-9],") = True Then
+                                If Regex.IsMatch(strFreqSpot(i), "^2,4[0-4][0-9],") = True Then
                                     blFreq(intArray) = True
                                 Else
                                     blHitAlertList(intArray) = True
@@ -240,9 +239,9 @@ Partial Public Class FormMain
                             Case Else
                                 ' Other rule texts are matched at the start of the frequency, so
                                 ' "7," matches "7,074.0" but not a 437 MHz spot "437,100.0".
-                                If strFreqSpot(start).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
+                                If strFreqSpot(i).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
                                     blFreq(intArray) = True
-                                ElseIf Not strFreqSpot(start).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
+                                ElseIf Not strFreqSpot(i).StartsWith(strFreq(intArray), System.StringComparison.OrdinalIgnoreCase) Then
                                     blHitAlertList(intArray) = True
                                 End If
                         End Select
@@ -250,32 +249,32 @@ Partial Public Class FormMain
 
                         ' The area rule matches either the spot's QTH code or its QTH name.
                         If strQthName(intArray) = "ALL" Or _
-                            strQthSpot(start).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Or _
-                            strQthNameSpot(start).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            strQthSpot(i).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Or _
+                            strQthNameSpot(i).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
 
                             blQthName(intArray) = True
 
-                        ElseIf strQthSpot(start).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Or _
-                            strQthNameSpot(start).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                        ElseIf strQthSpot(i).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Or _
+                            strQthNameSpot(i).IndexOf(strQthName(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
 
                             blHitAlertList(intArray) = True
                         End If
 
                         If strMode(intArray) = "ALL" Or _
-                            strModeSpot(start).IndexOf(strMode(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            strModeSpot(i).IndexOf(strMode(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
 
 
                             blMode(intArray) = True
-                        ElseIf strModeSpot(start).IndexOf(strMode(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                        ElseIf strModeSpot(i).IndexOf(strMode(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
 
                             blHitAlertList(intArray) = True
                         End If
 
                         If strComments(intArray) = "ALL" Or _
-                            strCommentsSpot(start).IndexOf(strComments(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            strCommentsSpot(i).IndexOf(strComments(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
 
                             blComments(intArray) = True
-                        ElseIf strCommentsSpot(start).IndexOf(strComments(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                        ElseIf strCommentsSpot(i).IndexOf(strComments(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
 
                             blHitAlertList(intArray) = True
                         End If
@@ -283,13 +282,13 @@ Partial Public Class FormMain
                         ' The spotter rule matches either the spotter's callsign or the spotter's
                         ' QTH.
                         If strCallSignFrom(intArray) = "ALL" Or _
-                            strCallSignFromSpot(start).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Or _
-                            strQthFromSpot(start).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
+                            strCallSignFromSpot(i).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Or _
+                            strQthFromSpot(i).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) <> -1 Then
 
                             blCallSignFrom(intArray) = True
 
-                        ElseIf strCallSignFromSpot(start).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Or _
-                            strQthFromSpot(start).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
+                        ElseIf strCallSignFromSpot(i).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Or _
+                            strQthFromSpot(i).IndexOf(strCallSignFrom(intArray), System.StringComparison.OrdinalIgnoreCase) = -1 Then
 
                             blHitAlertList(intArray) = True
                         End If
@@ -304,38 +303,38 @@ Partial Public Class FormMain
                                 TimerHitAlertListBlink.Enabled = True
 
 
-                                blHitSpot(start) = True
+                                blHitSpot(i) = True
 
-                                Static StaticStringSecond As String
+                                Static StaticStrAlertList As String
 
                                 If RichTextBoxAlertList.TextLength = 0 Then
-                                    RichTextBoxAlertList.Text = strDateSpot(start) & " " & strTimeSpot(start) & _
-                                        " | " & strCallsignToSpot(start) & " | " & strFreqSpot(start) & _
-                                        " | " & strQthNameSpot(start) & " [" & strQthSpot(start) & " ] (" & strModeSpot(start) & ")" & _
-                                        " | " & strCommentsSpot(start) & " | " & strCallSignFromSpot(start) & " [" & strQthFromSpot(start) & " ]"
+                                    RichTextBoxAlertList.Text = strDateSpot(i) & " " & strTimeSpot(i) & _
+                                        " | " & strCallsignToSpot(i) & " | " & strFreqSpot(i) & _
+                                        " | " & strQthNameSpot(i) & " [" & strQthSpot(i) & " ] (" & strModeSpot(i) & ")" & _
+                                        " | " & strCommentsSpot(i) & " | " & strCallSignFromSpot(i) & " [" & strQthFromSpot(i) & " ]"
 
-                                    StaticStringSecond = RichTextBoxAlertList.Text
+                                    StaticStrAlertList = RichTextBoxAlertList.Text
 
                                     ' PvStrAlertSpot is the date and time prefix of the newest
                                     ' hit. The loop below colours every line containing it, so all
                                     ' hits sharing that timestamp are marked: aqua on even lines,
                                     ' yellow on odd ones.
-                                    PvStrAlertSpot = strDateSpot(start) & " " & strTimeSpot(start) & " | "
+                                    PvStrAlertSpot = strDateSpot(i) & " " & strTimeSpot(i) & " | "
 
                                 ElseIf RichTextBoxAlertList.TextLength > 0 Then
 
                                     ' The alert list grows at the top: the new hit is written
                                     ' first and the previous text follows it.
-                                    StaticStringSecond = RichTextBoxAlertList.Text
+                                    StaticStrAlertList = RichTextBoxAlertList.Text
                                     RichTextBoxAlertList.Clear()
 
-                                    RichTextBoxAlertList.Text = strDateSpot(start) & " " & strTimeSpot(start) & _
-                                        " | " & strCallsignToSpot(start) & " | " & strFreqSpot(start) & _
-                                        " | " & strQthNameSpot(start) & " [" & strQthSpot(start) & " ] (" & strModeSpot(start) & ")" & _
-                                        " | " & strCommentsSpot(start) & " | " & strCallSignFromSpot(start) & " [" & strQthFromSpot(start) & " ]" & vbCrLf & _
-                                        StaticStringSecond
+                                    RichTextBoxAlertList.Text = strDateSpot(i) & " " & strTimeSpot(i) & _
+                                        " | " & strCallsignToSpot(i) & " | " & strFreqSpot(i) & _
+                                        " | " & strQthNameSpot(i) & " [" & strQthSpot(i) & " ] (" & strModeSpot(i) & ")" & _
+                                        " | " & strCommentsSpot(i) & " | " & strCallSignFromSpot(i) & " [" & strQthFromSpot(i) & " ]" & vbCrLf & _
+                                        StaticStrAlertList
 
-                                    PvStrAlertSpot = strDateSpot(start) & " " & strTimeSpot(start) & " | "
+                                    PvStrAlertSpot = strDateSpot(i) & " " & strTimeSpot(i) & " | "
 
                                 End If
 
@@ -419,7 +418,7 @@ Partial Public Class FormMain
 
                                 If DialogSettings.CheckBoxAlertBaloonTip.Checked = True Then
                                     NotifyIconAlert.BalloonTipTitle = ALERT_FOR_JCLUSTER_TITLE
-                                    NotifyIconAlert.BalloonTipText = strCallsignToSpot(start) & "  " & strFreqSpot(start) & " (" & strModeSpot(start) & ")  " & strQthNameSpot(start)
+                                    NotifyIconAlert.BalloonTipText = strCallsignToSpot(i) & "  " & strFreqSpot(i) & " (" & strModeSpot(i) & ")  " & strQthNameSpot(i)
                                     NotifyIconAlert.ShowBalloonTip(300)
 
                                 End If
@@ -427,7 +426,7 @@ Partial Public Class FormMain
                                 If DialogSettings.CheckBoxAlertLineNotify.Checked = True Then
 
                                     Dim data As String = ALERT_FOR_JCLUSTER_TITLE &
-                                        vbCrLf & strCallsignToSpot(start) & "  " & strFreqSpot(start) & " (" & strModeSpot(start) & ")  " & strQthNameSpot(start)
+                                        vbCrLf & strCallsignToSpot(i) & "  " & strFreqSpot(i) & " (" & strModeSpot(i) & ")  " & strQthNameSpot(i)
 
 
                                     LineNotify(data)
@@ -466,9 +465,6 @@ Partial Public Class FormMain
                 MsgBox("正しくデータ取得ができません。", MsgBoxStyle.Critical, "例外エラー")
 
             End If
-
-            ' start advances with i, so it always indexes the same spot as i.
-            start += 1
 
         Next i
 

@@ -7,19 +7,19 @@ Partial Public Class FormMain
 
     Private Async Sub TimerTaskSpot_Tick(sender As Object, e As EventArgs) Handles TimerTaskSpot.Tick
 
-        Dim erreur As String = ""
+        Dim strError As String = ""
 
         ' Skips this tick while an earlier one is still running, so reads never overlap.
         If STaskRunning Then Exit Sub
         STaskRunning = True
 
-        Dim no As Boolean
-        ' NewSpot is captured before ReadSpots runs.
-        no = blStartWebMessageReceived
+        Dim blNewSpot As Boolean
+        ' The read-complete flag is captured before ReadSpots clears it.
+        blNewSpot = blStartWebMessageReceived
 
-        If Not ReadSpots(erreur, Now) Then
+        If Not ReadSpots(strError, Now) Then
         Else
-            If no = True Then
+            If blNewSpot = True Then
                 Call SearchAlertSel()
             End If
         End If
@@ -32,7 +32,7 @@ Partial Public Class FormMain
     ''' TaskSpot2の読込が終わっていれば読込を止めて次の巡回(TimerSetAlertList)を始め、Trueを返す。
     ''' 読込中はFalseを返す。
     ''' </summary>
-    Private Function ReadSpots(ByRef erreur As String, dtRead As Date) As Boolean
+    Private Function ReadSpots(ByRef strError As String, dtRead As Date) As Boolean
         If blStartWebMessageReceived = False Then Return False
         blStartWebMessageReceived = False
         TimerTaskSpot2.Enabled = False
