@@ -93,9 +93,9 @@ Public Class DialogSettings
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_ALERM_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 ' The setaudio above reaches only an alias that is already open. On a fresh start
                 ' the tick handler opens the file and applies PvDblVolume again before play.
                 TimerCheckAlertAlermSound.Enabled = True
@@ -103,17 +103,17 @@ Public Class DialogSettings
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 TimerCheckAlertSound.Enabled = True
             ElseIf RadioButtonAlertAlermSoundAndSound.Checked = True Then
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_ALERM_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 ' The both-sounds option starts with the alarm, and its tick handler starts the
                 ' second sound when the alarm ends.
                 TimerCheckAlertAlermSound.Enabled = True
@@ -138,22 +138,22 @@ Public Class DialogSettings
             'アラーム音用のサウンドパスをセット
             PvStrPlayAliasName = SOUND_ALERM_SOUND
             '現在のアラームボリュームをセット
-            PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+            PvDblVolume = TrackBarAlertSoundVolume.Value
             '現在のボリュームに設定してサウンドを鳴らす
-            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
         ElseIf RadioButtonAlertSound.Checked = True Then
 
             'アラーム音用のサウンドパスをセット
             PvStrPlayAliasName = SOUND_SOUND
             '現在のアラームボリュームをセット
-            PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+            PvDblVolume = TrackBarAlertSoundVolume.Value
             '現在のボリュームに設定してサウンドを鳴らす
-            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
         ElseIf RadioButtonAlertAlermSoundAndSound.Checked = True Then
             '現在のアラームボリュームをセット
-            PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+            PvDblVolume = TrackBarAlertSoundVolume.Value
             '現在のボリュームに設定してサウンドを鳴らす
-            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+            mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
         End If
     End Sub
 
@@ -218,8 +218,8 @@ Public Class DialogSettings
         Call mciSendString(
         "status " & PvStrPlayAliasName & " mode",
             currentMode,
-            CInt(currentMode.Capacity),
-            CType(0, IntPtr))
+            currentMode.Capacity,
+            IntPtr.Zero)
         'バッファの文字列からゴミ(\0)を除く
         Dim mode As String =
             Replace(currentMode.ToString, vbNullChar, "")
@@ -238,21 +238,21 @@ Public Class DialogSettings
                 "open """ & strFilePath &
                 """ alias " & PvStrPlayAliasName &
                 " type mpegvideo",
-                Nothing, CInt(0), IntPtr.Zero
+                Nothing, 0, IntPtr.Zero
                 ) = 0 Then
                 'オープンに成功した場合
 
                 'サウンドファイルをボリューム設定してから再生
-                mciSendString("setaudio """ & PvStrPlayAliasName & """ volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio """ & PvStrPlayAliasName & """ volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 Call mciSendString("play " & PvStrPlayAliasName,
-                            Nothing, CInt(0), IntPtr.Zero)
+                            Nothing, 0, IntPtr.Zero)
             End If
         ElseIf mode = "stopped" Then
             '停止の場合
 
             'サウンドファイルを閉じる
             Call mciSendString("close " & PvStrPlayAliasName,
-            Nothing, CInt(0), IntPtr.Zero)
+            Nothing, 0, IntPtr.Zero)
             ' In the both-sounds mode the alarm hands over to the second timer. PvStrPlayAliasName
             ' stays "AlermSound", so asound.mp3 is opened under the alias just closed. Stop in
             ' that mode relies on this one alias covering both phases.
@@ -285,8 +285,8 @@ Public Class DialogSettings
         Call mciSendString(
         "status " & PvStrPlayAliasName & " mode",
             currentMode,
-            CInt(currentMode.Capacity),
-            CType(0, IntPtr))
+            currentMode.Capacity,
+            IntPtr.Zero)
         'バッファの文字列からゴミ(\0)を除く
         Dim mode As String =
             Replace(currentMode.ToString, vbNullChar, "")
@@ -303,21 +303,21 @@ Public Class DialogSettings
                 "open """ & strFilePath &
                 """ alias " & PvStrPlayAliasName &
                 " type mpegvideo",
-                Nothing, CInt(0), IntPtr.Zero
+                Nothing, 0, IntPtr.Zero
                 ) = 0 Then
                 'オープンに成功した場合
 
                 'サウンドファイルをボリューム設定してから再生
-                mciSendString("setaudio """ & PvStrPlayAliasName & """ volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio """ & PvStrPlayAliasName & """ volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 Call mciSendString("play " & PvStrPlayAliasName,
-                            Nothing, CInt(0), IntPtr.Zero)
+                            Nothing, 0, IntPtr.Zero)
             End If
         ElseIf mode = "stopped" Then
             '停止の場合
 
             'サウンドファイルを閉じる
             Call mciSendString("close " & PvStrPlayAliasName,
-            Nothing, CInt(0), IntPtr.Zero)
+            Nothing, 0, IntPtr.Zero)
             'サウンド選択
             CheckBoxSelectedSound.Enabled = True
             RadioButtonAlertAlermSound.Enabled = True
@@ -344,8 +344,8 @@ Public Class DialogSettings
             Call mciSendString(
             "status " & PvStrAliasName(i) & " mode",
                 currentMode,
-                CInt(currentMode.Capacity),
-                CType(0, IntPtr))
+                currentMode.Capacity,
+                IntPtr.Zero)
             'バッファの文字列からゴミ(\0)を除く
             Dim mode As String =
                 Replace(currentMode.ToString, vbNullChar, "")
@@ -353,8 +353,8 @@ Public Class DialogSettings
                 ' A cancel request is honoured only while the current entry is playing; otherwise
                 ' the entry is treated as finished.
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                     ' Cancel and normal completion share this reset. Both arrays shrink to one
                     ' empty entry and i returns to 0, so TimerPlaySound's empty-path branch starts
                     ' the next sequence from entry 0.
@@ -375,7 +375,7 @@ Public Class DialogSettings
             Else
                 ' Anything other than "playing" counts as finished, including an empty reply for
                 ' an alias that never opened.
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                 i = i + 1
                 PvStrPlayFilePath = PvStrFilePath(i)
                 PvStrPlayAliasName = PvStrAliasName(i)
@@ -390,15 +390,15 @@ Public Class DialogSettings
             Call mciSendString(
             "status " & PvStrAliasName(i) & " mode",
                 currentMode,
-                CInt(currentMode.Capacity),
-                CType(0, IntPtr))
+                currentMode.Capacity,
+                IntPtr.Zero)
             'バッファの文字列からゴミ(\0)を除く
             Dim mode As String =
                 Replace(currentMode.ToString, vbNullChar, "")
             If mode = "playing" Then
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                     PvStrSoundPlay = ""
                     i = 0
                     ReDim PvStrFilePath(0)
@@ -414,7 +414,7 @@ Public Class DialogSettings
                     PvBlCancelSound = False
                 End If
             Else
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                 i = i + 1
                 PvStrPlayFilePath = PvStrFilePath(i)
                 PvStrPlayAliasName = PvStrAliasName(i)
@@ -426,15 +426,15 @@ Public Class DialogSettings
             Call mciSendString(
             "status " & PvStrAliasName(i) & " mode",
                 currentMode,
-                CInt(currentMode.Capacity),
-                CType(0, IntPtr))
+                currentMode.Capacity,
+                IntPtr.Zero)
             'バッファの文字列からゴミ(\0)を除く
             Dim mode As String =
                 Replace(currentMode.ToString, vbNullChar, "")
             If mode = "playing" Then
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                     PvStrSoundPlay = ""
                     i = 0
                     ReDim PvStrFilePath(0)
@@ -451,7 +451,7 @@ Public Class DialogSettings
                 End If
             Else
                 ' The last entry finishing resets all sequence state the same way a cancel does.
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, CInt(0), IntPtr.Zero)
+                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
                 PvStrSoundPlay = ""
                 i = 0
                 ReDim PvStrFilePath(0)
@@ -477,7 +477,7 @@ Public Class DialogSettings
         ' as alias. If the last character is an ordinary one, Connected.wav is appended. "K1"
         ' gives K.wav, 1.wav, Connected.wav, while "5?" gives 5.wav, Question.wav. PvStrSoundPlay
         ' must be non-empty, otherwise arrayFilePath is never created.
-        Dim arrayStr(CInt(Len(PvStrSoundPlay)) - 1) As String
+        Dim arrayStr(Len(PvStrSoundPlay) - 1) As String
         Dim arrayFilePath() As String
         Dim length As Integer
 
@@ -523,17 +523,17 @@ Public Class DialogSettings
 
                 'アラームサウンド後のサウンド再生のためにチェック用のタイマーを停止
                 TimerSoundStatus.Enabled = False
-                Call mciSendString("close " & aliasName(i1), Nothing, CInt(0), IntPtr.Zero)
+                Call mciSendString("close " & aliasName(i1), Nothing, 0, IntPtr.Zero)
                 'サウンドファイルを開く
                 If mciSendString(
                     "open """ & arrayFilePath(i1) &
                     """ alias " & aliasName(i1),
-                    Nothing, CInt(0), IntPtr.Zero
+                    Nothing, 0, IntPtr.Zero
                     ) = 0 Then
                     'オープンに成功した場合
                     'サウンドファイルを再生
                     Call mciSendString("play " & aliasName(i1),
-                            Nothing, CInt(0), IntPtr.Zero)
+                            Nothing, 0, IntPtr.Zero)
                     PvStrPlayAliasName = aliasName(i1)
                     'アラームサウンド後のサウンド再生と判定するためにチェック用のタイマーをスタート
                     TimerSoundStatus.Enabled = True
@@ -569,14 +569,14 @@ Public Class DialogSettings
                 "open """ & PvStrPlayFilePath &
                 """ alias " & PvStrPlayAliasName &
                 " type mpegvideo",
-                Nothing, CInt(0), IntPtr.Zero
+                Nothing, 0, IntPtr.Zero
                 ) = 0 Then
                 'オープンに成功した場合
 
                 'サウンドファイルをボリューム設定してから再生
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 Call mciSendString("play " & PvStrPlayAliasName,
-                            Nothing, CInt(0), IntPtr.Zero)
+                            Nothing, 0, IntPtr.Zero)
                 ' TimerSoundStatus then polls this alias for its end.
                 TimerSoundStatus.Enabled = True
                 TimerPlaySound.Enabled = False
@@ -587,14 +587,14 @@ Public Class DialogSettings
                 "open """ & PvStrPlayFilePath &
                 """ alias " & PvStrPlayAliasName &
                 " type mpegvideo",
-                Nothing, CInt(0), IntPtr.Zero
+                Nothing, 0, IntPtr.Zero
                 ) = 0 Then
                 'オープンに成功した場合
 
                 'サウンドファイルをボリューム設定してから再生
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
                 Call mciSendString("play " & PvStrPlayAliasName,
-                            Nothing, CInt(0), IntPtr.Zero)
+                            Nothing, 0, IntPtr.Zero)
                 TimerSoundStatus.Enabled = True
                 TimerPlaySound.Enabled = False
 
@@ -620,24 +620,24 @@ Public Class DialogSettings
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_ALERM_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
 
             ElseIf RadioButtonAlertSound.Checked = True Then
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
             ElseIf RadioButtonAlertAlermSoundAndSound.Checked = True Then
                 'アラーム音用のサウンドパスをセット
                 PvStrPlayAliasName = SOUND_ALERM_SOUND
                 'アラームボリュームをセット
-                PvDblVolume = CDbl(TrackBarAlertSoundVolume.Value)
+                PvDblVolume = TrackBarAlertSoundVolume.Value
                 'ボリュームに設定してサウンドを鳴らす
-                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, CInt(0), CType(0, IntPtr))
+                mciSendString("setaudio " & PvStrPlayAliasName & " volume to " & PvDblVolume, Nothing, 0, IntPtr.Zero)
             End If
             RadioButtonAlertAlermSound.Enabled = True
             RadioButtonAlertSound.Enabled = True

@@ -186,7 +186,7 @@ Partial Public Class FormMain
               New Text.DecoderReplacementFallback("?")
             Dim ie As Text.Encoding = System.Text.Encoding.GetEncoding(
               "shift_jis", System.Text.EncoderFallback.ReplacementFallback,
-              CType(de, System.Text.DecoderFallback))
+              de)
 
             'VisualBasic.FileIOの名前空間にある
             'TextFieldParserオブジェクトを作成
