@@ -37,7 +37,7 @@ Public Class DialogSettings
     ''' Position in PvStrAliasName for TimerSoundStatus_Tick. It is a field so it survives between
     ''' ticks, and every end or cancel resets it to 0.
     ''' </summary>
-    Private i As Integer
+    Private PvIntPlayIndex As Integer
     Private j As Integer
     Private k As Integer
 
@@ -336,13 +336,14 @@ Public Class DialogSettings
         '再生状態を調べる
         Dim currentMode As New StringBuilder
 
-        ' PvStrAliasName and PvStrFilePath are parallel arrays indexed by i. The branches split i
-        ' into the first entry (0), the middle entries (1 to s - 2) and the last entry (s - 1).
-        ' Advancing from entry 0 reads index 1, so a sequence needs at least two entries.
+        ' PvStrAliasName and PvStrFilePath are parallel arrays indexed by PvIntPlayIndex. The
+        ' branches split it into the first entry (0), the middle entries (1 to s - 2) and the last
+        ' entry (s - 1). Advancing from entry 0 reads index 1, so a sequence needs at least two
+        ' entries.
         Dim s As Integer = PvStrAliasName.Count()
-        If i = 0 Then
+        If PvIntPlayIndex = 0 Then
             Call mciSendString(
-            "status " & PvStrAliasName(i) & " mode",
+            "status " & PvStrAliasName(PvIntPlayIndex) & " mode",
                 currentMode,
                 currentMode.Capacity,
                 IntPtr.Zero)
@@ -353,13 +354,13 @@ Public Class DialogSettings
                 ' A cancel request is honoured only while the current entry is playing; otherwise
                 ' the entry is treated as finished.
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
                     ' Cancel and normal completion share this reset. Both arrays shrink to one
-                    ' empty entry and i returns to 0, so TimerPlaySound's empty-path branch starts
-                    ' the next sequence from entry 0.
+                    ' empty entry and PvIntPlayIndex returns to 0, so TimerPlaySound's empty-path
+                    ' branch starts the next sequence from entry 0.
                     PvStrSoundPlay = ""
-                    i = 0
+                    PvIntPlayIndex = 0
                     ReDim PvStrFilePath(0)
                     PvStrFilePath(0) = ""
                     ReDim PvStrAliasName(0)
@@ -375,20 +376,20 @@ Public Class DialogSettings
             Else
                 ' Anything other than "playing" counts as finished, including an empty reply for
                 ' an alias that never opened.
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
-                i = i + 1
-                PvStrPlayFilePath = PvStrFilePath(i)
-                PvStrPlayAliasName = PvStrAliasName(i)
+                Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
+                PvIntPlayIndex = PvIntPlayIndex + 1
+                PvStrPlayFilePath = PvStrFilePath(PvIntPlayIndex)
+                PvStrPlayAliasName = PvStrAliasName(PvIntPlayIndex)
                 ' TimerPlaySound opens the next file. This timer stays stopped until that open
                 ' succeeds and re-enables it.
                 TimerPlaySound.Enabled = True
                 TimerSoundStatus.Enabled = False
             End If
 
-        ElseIf i >= 1 And i <= s - 2 Then
+        ElseIf PvIntPlayIndex >= 1 And PvIntPlayIndex <= s - 2 Then
 
             Call mciSendString(
-            "status " & PvStrAliasName(i) & " mode",
+            "status " & PvStrAliasName(PvIntPlayIndex) & " mode",
                 currentMode,
                 currentMode.Capacity,
                 IntPtr.Zero)
@@ -397,10 +398,10 @@ Public Class DialogSettings
                 Replace(currentMode.ToString, vbNullChar, "")
             If mode = "playing" Then
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
                     PvStrSoundPlay = ""
-                    i = 0
+                    PvIntPlayIndex = 0
                     ReDim PvStrFilePath(0)
                     PvStrFilePath(0) = ""
                     ReDim PvStrAliasName(0)
@@ -414,17 +415,17 @@ Public Class DialogSettings
                     PvBlCancelSound = False
                 End If
             Else
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
-                i = i + 1
-                PvStrPlayFilePath = PvStrFilePath(i)
-                PvStrPlayAliasName = PvStrAliasName(i)
+                Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
+                PvIntPlayIndex = PvIntPlayIndex + 1
+                PvStrPlayFilePath = PvStrFilePath(PvIntPlayIndex)
+                PvStrPlayAliasName = PvStrAliasName(PvIntPlayIndex)
                 TimerPlaySound.Enabled = True
                 TimerSoundStatus.Enabled = False
             End If
-        ElseIf i >= 1 And i = s - 1 Then
+        ElseIf PvIntPlayIndex >= 1 And PvIntPlayIndex = s - 1 Then
 
             Call mciSendString(
-            "status " & PvStrAliasName(i) & " mode",
+            "status " & PvStrAliasName(PvIntPlayIndex) & " mode",
                 currentMode,
                 currentMode.Capacity,
                 IntPtr.Zero)
@@ -433,10 +434,10 @@ Public Class DialogSettings
                 Replace(currentMode.ToString, vbNullChar, "")
             If mode = "playing" Then
                 If PvBlCancelSound = True Then
-                    Call mciSendString("stop " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
-                    Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("stop " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
+                    Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
                     PvStrSoundPlay = ""
-                    i = 0
+                    PvIntPlayIndex = 0
                     ReDim PvStrFilePath(0)
                     PvStrFilePath(0) = ""
                     ReDim PvStrAliasName(0)
@@ -451,9 +452,9 @@ Public Class DialogSettings
                 End If
             Else
                 ' The last entry finishing resets all sequence state the same way a cancel does.
-                Call mciSendString("close " & PvStrAliasName(i), Nothing, 0, IntPtr.Zero)
+                Call mciSendString("close " & PvStrAliasName(PvIntPlayIndex), Nothing, 0, IntPtr.Zero)
                 PvStrSoundPlay = ""
-                i = 0
+                PvIntPlayIndex = 0
                 ReDim PvStrFilePath(0)
                 PvStrFilePath(0) = ""
                 ReDim PvStrAliasName(0)
@@ -515,7 +516,7 @@ Public Class DialogSettings
         Next
         'サウンド再生
         ''アラームサウンドが再生されていない場合
-        If PvBlSoundStatus = False And PvBlSoundStatus = False Then
+        If PvBlSoundStatus = False Then
             ' Play is sent without "wait", so each call returns at once and the loop opens and
             ' starts the next file immediately. Each alias is closed before it is opened, which
             ' releases the device an earlier play or a repeated character left open under it.
