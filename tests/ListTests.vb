@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports Alert_for_J_cluster2000
 
-''' <summary>Jobs 1 to 6, 9, 15 and 16: start, the alert list and its files, the history boxes, About, exit.</summary>
+''' <summary>Start, the alert list and its files, the history boxes, About, exit.</summary>
 <Collection("ui")>
 Public Class ListTests
 

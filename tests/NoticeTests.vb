@@ -4,7 +4,7 @@ Imports System.Text
 Imports Alert_for_J_cluster2000
 Imports JClusterSite
 
-''' <summary>Jobs 10 to 13: sound and its stop, the notices on a hit, the settings dialog, the mini window.</summary>
+''' <summary>Sound and its stop, the notices on a hit, the settings dialog, the mini window.</summary>
 <Collection("ui")>
 Public Class NoticeTests
 

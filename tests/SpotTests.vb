@@ -6,7 +6,7 @@ Imports System.Reflection
 Imports Alert_for_J_cluster2000
 Imports JClusterSite
 
-''' <summary>Jobs 7 and 8: alerting against the site stand-in on 127.0.0.1:18080 (tests' App.config).</summary>
+''' <summary>Alerting ON and OFF against the site stand-in on 127.0.0.1:18080 (tests' App.config).</summary>
 <Collection("ui")>
 Public Class SpotTests
 
